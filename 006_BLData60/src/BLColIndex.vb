@@ -1,0 +1,2 @@
+Public Class BLColIndex
+End Class

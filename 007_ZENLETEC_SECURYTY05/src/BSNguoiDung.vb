@@ -1,0 +1,2 @@
+Public Class BSNguoiDung
+End Class

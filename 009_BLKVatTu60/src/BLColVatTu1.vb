@@ -1,0 +1,2 @@
+Public Class BLColVatTu1
+End Class

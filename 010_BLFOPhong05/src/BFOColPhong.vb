@@ -1,0 +1,2 @@
+Public Class BFOColPhong
+End Class
