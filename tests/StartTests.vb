@@ -3,6 +3,7 @@ Public Class StartTests
     Public Sub ProgramStartOpensMainWindow()
         Dim t As New Threading.Thread(Sub() FBManagement.modMain.Main())
         t.SetApartmentState(Threading.ApartmentState.STA)
+        t.IsBackground = True
         t.Start()
         Dim main As Form = Nothing
         For i = 1 To 100
@@ -12,6 +13,7 @@ Public Class StartTests
         Next
         Assert.NotNull(main)
         Assert.True(main.IsMdiContainer)
+        Assert.Equal(ConnectionState.Open, FBManagement.modMain.DBWork.State)
         main.Invoke(Sub() main.Close())
         Assert.True(t.Join(5000))
     End Sub

@@ -1,0 +1,215 @@
+-- Database of the suite (T-SQL): the tables and the stored procedures the parts call.
+
+-- Customers (KhachHang1)
+CREATE TABLE DMUC_CHKhachHang (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    GeoCode int,
+    Ma nvarchar(50),
+    Ten nvarchar(255),
+    DiaChi int,
+    DiaChiText nvarchar(255),
+    GiamDoc nvarchar(100),
+    DienThoai nvarchar(50),
+    Fax nvarchar(50),
+    TaiKhoan nvarchar(100),
+    MaSoThue nvarchar(50),
+    KeToanTruong nvarchar(100),
+    NguoiGiaoDich nvarchar(100),
+    WebSite nvarchar(100),
+    Email nvarchar(100),
+    GhiChu nvarchar(255),
+    Store1 nvarchar(255),
+    Store2 nvarchar(255),
+    Store3 int,
+    Store4 float,
+    FlagType int,
+    NguoiDung int,
+    CapDo int,
+    TGTN datetime
+)
+GO
+
+CREATE PROCEDURE DMUC_CHKhachHang_Load @mvarID int AS
+SELECT ID, GeoCode, Ma, Ten, DiaChi, DiaChiText, GiamDoc, DienThoai, Fax, TaiKhoan, MaSoThue, KeToanTruong, NguoiGiaoDich, WebSite, Email, GhiChu, Store1, Store2, Store3, Store4, FlagType, NguoiDung, CapDo, TGTN FROM DMUC_CHKhachHang WHERE ID = @mvarID;
+GO
+
+CREATE PROCEDURE DMUC_CHKhachHang_Load_All AS
+SELECT ID, GeoCode, Ma, Ten, DiaChi, DiaChiText, GiamDoc, DienThoai, Fax, TaiKhoan, MaSoThue, KeToanTruong, NguoiGiaoDich, WebSite, Email, GhiChu, Store1, Store2, Store3, Store4, FlagType, NguoiDung, CapDo, TGTN FROM DMUC_CHKhachHang ORDER BY Ma;
+GO
+
+CREATE PROCEDURE DMUC_CHKhachHang_Load_ByMa @mvarMa nvarchar(50) AS
+SELECT ID, GeoCode, Ma, Ten, DiaChi, DiaChiText, GiamDoc, DienThoai, Fax, TaiKhoan, MaSoThue, KeToanTruong, NguoiGiaoDich, WebSite, Email, GhiChu, Store1, Store2, Store3, Store4, FlagType, NguoiDung, CapDo, TGTN FROM DMUC_CHKhachHang WHERE Ma = @mvarMa;
+GO
+
+CREATE PROCEDURE DMUC_CHKhachHang_Load_LikeMa @mvarMa nvarchar(50) AS
+SELECT ID, GeoCode, Ma, Ten, DiaChi, DiaChiText, GiamDoc, DienThoai, Fax, TaiKhoan, MaSoThue, KeToanTruong, NguoiGiaoDich, WebSite, Email, GhiChu, Store1, Store2, Store3, Store4, FlagType, NguoiDung, CapDo, TGTN FROM DMUC_CHKhachHang WHERE Ma LIKE @mvarMa ORDER BY Ma;
+GO
+
+CREATE PROCEDURE DMUC_CHKhachHang_Insert @mvarID int OUTPUT,
+    @mvarGeoCode int,
+    @mvarMa nvarchar(50),
+    @mvarTen nvarchar(255),
+    @mvarDiaChi int,
+    @mvarDiaChiText nvarchar(255),
+    @mvarGiamDoc nvarchar(100),
+    @mvarDienThoai nvarchar(50),
+    @mvarFax nvarchar(50),
+    @mvarTaiKhoan nvarchar(100),
+    @mvarMaSoThue nvarchar(50),
+    @mvarKeToanTruong nvarchar(100),
+    @mvarNguoiGiaoDich nvarchar(100),
+    @mvarWebSite nvarchar(100),
+    @mvarEmail nvarchar(100),
+    @mvarGhiChu nvarchar(255),
+    @mvarStore1 nvarchar(255),
+    @mvarStore2 nvarchar(255),
+    @mvarStore3 int,
+    @mvarStore4 float,
+    @mvarFlagType int,
+    @mvarNguoiDung int,
+    @mvarCapDo int,
+    @mvarTGTN datetime AS
+INSERT INTO DMUC_CHKhachHang (GeoCode, Ma, Ten, DiaChi, DiaChiText, GiamDoc, DienThoai, Fax, TaiKhoan, MaSoThue, KeToanTruong, NguoiGiaoDich, WebSite, Email, GhiChu, Store1, Store2, Store3, Store4, FlagType, NguoiDung, CapDo, TGTN)
+VALUES (@mvarGeoCode, @mvarMa, @mvarTen, @mvarDiaChi, @mvarDiaChiText, @mvarGiamDoc, @mvarDienThoai, @mvarFax, @mvarTaiKhoan, @mvarMaSoThue, @mvarKeToanTruong, @mvarNguoiGiaoDich, @mvarWebSite, @mvarEmail, @mvarGhiChu, @mvarStore1, @mvarStore2, @mvarStore3, @mvarStore4, @mvarFlagType, @mvarNguoiDung, @mvarCapDo, @mvarTGTN);
+SET @mvarID = @@IDENTITY;
+GO
+
+CREATE PROCEDURE DMUC_CHKhachHang_Update @mvarID int,
+    @mvarGeoCode int,
+    @mvarMa nvarchar(50),
+    @mvarTen nvarchar(255),
+    @mvarDiaChi int,
+    @mvarDiaChiText nvarchar(255),
+    @mvarGiamDoc nvarchar(100),
+    @mvarDienThoai nvarchar(50),
+    @mvarFax nvarchar(50),
+    @mvarTaiKhoan nvarchar(100),
+    @mvarMaSoThue nvarchar(50),
+    @mvarKeToanTruong nvarchar(100),
+    @mvarNguoiGiaoDich nvarchar(100),
+    @mvarWebSite nvarchar(100),
+    @mvarEmail nvarchar(100),
+    @mvarGhiChu nvarchar(255),
+    @mvarStore1 nvarchar(255),
+    @mvarStore2 nvarchar(255),
+    @mvarStore3 int,
+    @mvarStore4 float,
+    @mvarFlagType int,
+    @mvarNguoiDung int,
+    @mvarCapDo int,
+    @mvarTGTN datetime AS
+UPDATE DMUC_CHKhachHang SET GeoCode = @mvarGeoCode, Ma = @mvarMa, Ten = @mvarTen, DiaChi = @mvarDiaChi, DiaChiText = @mvarDiaChiText, GiamDoc = @mvarGiamDoc, DienThoai = @mvarDienThoai, Fax = @mvarFax, TaiKhoan = @mvarTaiKhoan, MaSoThue = @mvarMaSoThue, KeToanTruong = @mvarKeToanTruong, NguoiGiaoDich = @mvarNguoiGiaoDich, WebSite = @mvarWebSite, Email = @mvarEmail, GhiChu = @mvarGhiChu, Store1 = @mvarStore1, Store2 = @mvarStore2, Store3 = @mvarStore3, Store4 = @mvarStore4, FlagType = @mvarFlagType, NguoiDung = @mvarNguoiDung, CapDo = @mvarCapDo, TGTN = @mvarTGTN
+WHERE ID = @mvarID;
+GO
+
+CREATE PROCEDURE DMUC_CHKhachHang_Delete @mvarID int AS
+DELETE FROM DMUC_CHKhachHang WHERE ID = @mvarID;
+GO
+
+CREATE PROCEDURE DMUC_CHKhachHang_Delete_ByParent @mvarGeoCode int AS
+DELETE FROM DMUC_CHKhachHang WHERE GeoCode = @mvarGeoCode;
+GO
+
+-- Small front office (SmallFO)
+CREATE TABLE DATA_FODoan (
+    ID int PRIMARY KEY,
+    Parent int,
+    TenDoan nvarchar(100),
+    SoGPDuLich nvarchar(50),
+    SoLUongKhach int,
+    SoLuongPhong int,
+    DenTu nvarchar(100),
+    NGayVao datetime,
+    NGayRa datetime,
+    LoaiKhach int,
+    TruongDoan nvarchar(100),
+    SoDT nvarchar(50),
+    NguoiDung int,
+    CapDo int,
+    TGTN datetime,
+    Status int,
+    FlagType int,
+    GhiChu nvarchar(255),
+    SoPhong nvarchar(255)
+)
+GO
+
+CREATE TABLE DATA_FOKhach (
+    ID int PRIMARY KEY,
+    Parent int,
+    TenKhach nvarchar(100),
+    NgaySinh datetime,
+    GioiTInh int,
+    QuocTich nvarchar(50),
+    SoHoChieu nvarchar(50),
+    NgayCap datetime,
+    SoVISA nvarchar(50),
+    NgayHetHanVS datetime,
+    THeTamTru nvarchar(50),
+    SoNhapCanh nvarchar(50),
+    NGayNhapCanh datetime,
+    NgayXuatCanh datetime,
+    CuaKHauVao nvarchar(50),
+    MaSoChuyenBay nvarchar(50),
+    MucDich nvarchar(100),
+    CoQuan nvarchar(100),
+    DienThoai nvarchar(50),
+    DiaChiCQ nvarchar(255),
+    SoPhong int,
+    LoaiPhong int,
+    LoaiTien int,
+    GiaPhong float,
+    TyGia float,
+    DatCoc float,
+    GiamGia float,
+    GhiChu nvarchar(255),
+    NgayVao datetime,
+    NgayRa datetime,
+    Status int,
+    FlagType int,
+    ParentMe int,
+    TongChiPhi float,
+    DaTra float,
+    ConNo float,
+    KhacS nvarchar(255),
+    KhacD float,
+    NguoiDung int,
+    CapDo int,
+    TGTN datetime
+)
+GO
+
+CREATE TABLE DATA_FOFolio (
+    ID int PRIMARY KEY,
+    Parent int,
+    IDKhach int,
+    SoPhong nvarchar(20),
+    DienGiai nvarchar(255),
+    IDKhach1 int,
+    SoLuong float,
+    DonGia float,
+    ThanhTien float,
+    Status int,
+    FlagType int,
+    ParentMe int,
+    NguoiDung int,
+    CapDo int,
+    TGTN datetime,
+    NGayVao datetime,
+    NgayRa datetime
+)
+GO
+
+CREATE TABLE DMUC_CHDonViTienTe (
+    ID int PRIMARY KEY,
+    Ten nvarchar(50)
+)
+GO
+
+CREATE TABLE DMUC_CHGiaPhong (
+    ID int PRIMARY KEY,
+    LoaiPhong int,
+    GiaVND float,
+    GiaUSD float
+)
+GO

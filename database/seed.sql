@@ -1,0 +1,8 @@
+-- Rows a first run needs.
+INSERT INTO DMUC_CHDonViTienTe (ID, Ten) VALUES (1, N'VND');
+INSERT INTO DMUC_CHDonViTienTe (ID, Ten) VALUES (2, N'USD');
+INSERT INTO DMUC_CHDonViTienTe (ID, Ten) VALUES (3, N'EURO');
+INSERT INTO DMUC_CHGiaPhong (ID, LoaiPhong, GiaVND, GiaUSD) VALUES (1, 1, 500000, 25);
+INSERT INTO DMUC_CHGiaPhong (ID, LoaiPhong, GiaVND, GiaUSD) VALUES (2, 1, 700000, 35);
+INSERT INTO DMUC_CHGiaPhong (ID, LoaiPhong, GiaVND, GiaUSD) VALUES (3, 2, 1000000, 50);
+GO
