@@ -213,3 +213,69 @@ CREATE TABLE DMUC_CHGiaPhong (
     GiaUSD float
 )
 GO
+
+-- Catalogs of the maker's data library (BLData60): rows read as BLIndex (ID, Ten) or
+-- BLMaTenParent (ID, Ma, Ten, Parent)
+CREATE TABLE DMUC_CHFlagType (ID int IDENTITY(1,1) PRIMARY KEY, Ten nvarchar(100))
+GO
+CREATE PROCEDURE DMUC_CHFlagType_Load @mvarID int AS
+SELECT ID, Ten FROM DMUC_CHFlagType WHERE ID = @mvarID;
+GO
+CREATE PROCEDURE DMUC_CHFlagType_Load_All AS
+SELECT ID, Ten FROM DMUC_CHFlagType ORDER BY ID;
+GO
+
+CREATE TABLE DMUC_CHDiaChi (ID int IDENTITY(1,1) PRIMARY KEY, Ten nvarchar(255))
+GO
+CREATE PROCEDURE DMUC_CHDiaChi_Load @mvarID int AS
+SELECT ID, Ten FROM DMUC_CHDiaChi WHERE ID = @mvarID;
+GO
+
+CREATE TABLE DMUC_FOGuestType (ID int IDENTITY(1,1) PRIMARY KEY, Ten nvarchar(100))
+GO
+CREATE PROCEDURE DMUC_FOGuestType_Load @mvarID int AS
+SELECT ID, Ten FROM DMUC_FOGuestType WHERE ID = @mvarID;
+GO
+CREATE PROCEDURE DMUC_FOGuestType_Load_All AS
+SELECT ID, Ten FROM DMUC_FOGuestType ORDER BY ID;
+GO
+
+CREATE TABLE DMUC_CHGioiTinh (ID int IDENTITY(1,1) PRIMARY KEY, Ten nvarchar(50))
+GO
+CREATE PROCEDURE DMUC_CHGioiTinh_Load_All AS
+SELECT ID, Ten FROM DMUC_CHGioiTinh ORDER BY ID;
+GO
+
+CREATE TABLE DMUC_FOLoaiPhong (ID int IDENTITY(1,1) PRIMARY KEY, Ma nvarchar(20), Ten nvarchar(100), Parent int)
+GO
+CREATE PROCEDURE DMUC_FOLoaiPhong_Load_All AS
+SELECT ID, Ma, Ten, Parent FROM DMUC_FOLoaiPhong ORDER BY ID;
+GO
+
+CREATE TABLE DMUC_CHNhomHang (ID int IDENTITY(1,1) PRIMARY KEY, Ma nvarchar(20), Ten nvarchar(100), Parent int)
+GO
+CREATE PROCEDURE DMUC_CHNhomHang_Load_All AS
+SELECT ID, Ma, Ten, Parent FROM DMUC_CHNhomHang ORDER BY Ma;
+GO
+CREATE PROCEDURE DMUC_CHNhomHang_Load_ByMa @mvarMa nvarchar(20) AS
+SELECT ID, Ma, Ten, Parent FROM DMUC_CHNhomHang WHERE Ma = @mvarMa;
+GO
+
+-- Users, their rights and the action log (ZENLETEC_SECURYTY05, BSHotelSercurity)
+CREATE TABLE SYS_NguoiDung (ID int IDENTITY(1,1) PRIMARY KEY, UserName nvarchar(50))
+GO
+CREATE TABLE SYS_NguoiDungQuyen (NguoiDung int, Quyen int)
+GO
+CREATE PROCEDURE SYS_NguoiDung_Load @mvarID int AS
+SELECT ID, UserName FROM SYS_NguoiDung WHERE ID = @mvarID;
+GO
+CREATE PROCEDURE SYS_NguoiDung_CheckRight @mvarID int, @mvarQuyen int AS
+SELECT Quyen FROM SYS_NguoiDungQuyen WHERE NguoiDung = @mvarID AND Quyen = @mvarQuyen;
+GO
+
+CREATE TABLE SYS_TheoDoiHanhDong (ID int IDENTITY(1,1) PRIMARY KEY, Parent int, ObjectID int, ActionID int, TableID int, NgayThang datetime)
+GO
+CREATE PROCEDURE SYS_TheoDoiHanhDong_Insert @mvarID int OUTPUT, @mvarParent int, @mvarObjectID int, @mvarActionID int, @mvarTableID int, @mvarNgayThang datetime AS
+INSERT INTO SYS_TheoDoiHanhDong (Parent, ObjectID, ActionID, TableID, NgayThang) VALUES (@mvarParent, @mvarObjectID, @mvarActionID, @mvarTableID, @mvarNgayThang);
+SET @mvarID = @@IDENTITY;
+GO

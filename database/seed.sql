@@ -6,3 +6,18 @@ INSERT INTO DMUC_CHGiaPhong (ID, LoaiPhong, GiaVND, GiaUSD) VALUES (1, 1, 500000
 INSERT INTO DMUC_CHGiaPhong (ID, LoaiPhong, GiaVND, GiaUSD) VALUES (2, 1, 700000, 35);
 INSERT INTO DMUC_CHGiaPhong (ID, LoaiPhong, GiaVND, GiaUSD) VALUES (3, 2, 1000000, 50);
 GO
+
+INSERT INTO DMUC_CHFlagType (Ten) VALUES (N'Khách lẻ');
+INSERT INTO DMUC_CHFlagType (Ten) VALUES (N'Công ty');
+INSERT INTO DMUC_CHFlagType (Ten) VALUES (N'Đại lý');
+INSERT INTO DMUC_FOGuestType (Ten) VALUES (N'Khách nội địa');
+INSERT INTO DMUC_FOGuestType (Ten) VALUES (N'Khách quốc tế');
+INSERT INTO DMUC_CHGioiTinh (Ten) VALUES (N'Nam');
+INSERT INTO DMUC_CHGioiTinh (Ten) VALUES (N'Nữ');
+INSERT INTO DMUC_FOLoaiPhong (Ma, Ten, Parent) VALUES (N'STD', N'Standard', 0);
+INSERT INTO DMUC_FOLoaiPhong (Ma, Ten, Parent) VALUES (N'SUP', N'Superior', 0);
+INSERT INTO SYS_NguoiDung (UserName) VALUES (N'admin');
+INSERT INTO SYS_NguoiDung (UserName) VALUES (N'user');
+INSERT INTO SYS_NguoiDungQuyen (NguoiDung, Quyen) VALUES (1, 55);
+INSERT INTO SYS_NguoiDungQuyen (NguoiDung, Quyen) VALUES (1, 96);
+GO

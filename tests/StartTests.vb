@@ -1,7 +1,7 @@
 Public Class StartTests
     <Fact>
     Public Sub ProgramStartOpensMainWindow()
-        Dim t As New Threading.Thread(Sub() FBManagement.modMain.Main())
+        Dim t As New Threading.Thread(Sub() FBManagement.modMain.Main({}))
         t.SetApartmentState(Threading.ApartmentState.STA)
         t.IsBackground = True
         t.Start()
@@ -14,6 +14,7 @@ Public Class StartTests
         Assert.NotNull(main)
         Assert.True(main.IsMdiContainer)
         Assert.Equal(ConnectionState.Open, FBManagement.modMain.DBWork.State)
+        Assert.Equal("admin", FBManagement.modMain.UserLogin.UserName)
         main.Invoke(Sub() main.Close())
         Assert.True(t.Join(5000))
     End Sub

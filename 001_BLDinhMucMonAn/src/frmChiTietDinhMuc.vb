@@ -4,7 +4,7 @@ Imports VB = Microsoft.VisualBasic
 Imports BSHotelSercurity.BSHSubFunctions
 Imports BLKVatTu60
 Imports BLData60.BNHSubFunctions
-Imports BNH_SECURYTY05
+Imports ZENLETEC_SECURYTY05
 
 Friend Class frmChiTietDinhMuc
     Inherits System.Windows.Forms.Form

@@ -2,14 +2,14 @@ Imports System.Data
 Imports System.Data.SqlClient
 Imports System.Data.SqlDbType
 Imports BLData60
-Imports BNH_SECURYTY05
+Imports ZENLETEC_SECURYTY05
 ''' <summary>
 ''' Customer collection held in a SortedList, so enumeration follows key order, not insertion order.
 ''' All keys in one list must be comparable with each other, since SortedList compares them on every
 ''' add and lookup.
 ''' </summary>
 Public Class BLColKhachHang1
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     Implements IEnumerable
 
     Dim mCol As New SortedList

@@ -1,5 +1,5 @@
 Imports BLData60
-Imports BNH_SECURYTY05
+Imports ZENLETEC_SECURYTY05
 Partial Friend Class frmKhachHang1
 
     Public Sub New()
