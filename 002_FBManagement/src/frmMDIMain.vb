@@ -236,4 +236,43 @@ Partial Public Class frmMDIMain
 
 #End Region
 
+#Region " Parts of the programme "
+    ' Each handler does only a host's part: the programme's connection and user, the catalogs a
+    ' dialog needs, the dialog opened, and what it leaves to its caller saved.
+    Private mvarColKhachHang As KhachHang1.BLColKhachHang1
+
+    Private Function LoadFlagTypes() As BLColIndex
+        LoadFlagTypes = New BLColIndex("DMUC_CHFlagType")
+        LoadFlagTypes.DBWork = modMain.DBWork
+        LoadFlagTypes.LoadAll()
+    End Function
+
+    Private Function NewColKhachHang() As KhachHang1.BLColKhachHang1
+        NewColKhachHang = New KhachHang1.BLColKhachHang1("DMUC_CHKhachHang")
+        NewColKhachHang.DBWork = modMain.DBWork
+        NewColKhachHang.TableNameFlagType = "DMUC_CHFlagType"
+        NewColKhachHang.Title = Me.Text
+    End Function
+
+    Private Sub mnuToolsKhachHangNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsKhachHangNew.Click
+        NewColKhachHang().InputData(LoadFlagTypes(), "Khách hàng mới")
+    End Sub
+
+    Private Sub mnuToolsKhachHangFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsKhachHangFind.Click
+        Dim sMa As String = InputBox("Mã khách hàng (bắt đầu bằng):", Me.Text)
+        If sMa.Trim = "" Then Exit Sub
+        mvarColKhachHang = NewColKhachHang()
+        mvarColKhachHang.LoadLikeMa(sMa.Trim & "%")
+        lvListview.Items.Clear()
+        mvarColKhachHang.ShowToListView(lvListview)
+    End Sub
+
+    Private Sub lvListview_ItemActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvListview.ItemActivate, mnuContextShow.Click
+        If lvListview.SelectedItems.Count = 0 Then Exit Sub
+        Dim mObj As KhachHang1.BLKhachHang1 = TryCast(lvListview.SelectedItems(0).Tag, KhachHang1.BLKhachHang1)
+        If mObj Is Nothing Then Exit Sub
+        If mObj.Show(LoadFlagTypes(), mObj.Ten) AndAlso mObj.Save() Then mObj.ShowToListView(lvListview.SelectedItems(0))
+    End Sub
+#End Region
+
 End Class

@@ -541,9 +541,8 @@ Public Class BLKhachHang1
     End Function
 
     Private Sub txt_KeyChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMa.TextChanged, txtGeoCode.TextChanged, txtStore3.TextChanged, txtStore4.TextChanged, txtTen.TextChanged, txtDiaChiText.TextChanged, txtGiamDoc.TextChanged, txtDienThoai.TextChanged, txtFax.TextChanged, txtTaiKhoan.TextChanged, txtMaSoThue.TextChanged, txtTGTN.TextChanged, txtNguoiGiaoDich.TextChanged, txtWebSite.TextChanged, txtEmail.TextChanged, txtStore1.TextChanged, txtStore2.TextChanged, txtCapDo.TextChanged, txtKeToanTruong.TextChanged, txtGhiChu.TextChanged
-        ' Any field with non-blank text enables OK. Nothing here disables it again, so clearing
-        ' every field leaves OK enabled.
-        If sender.text.trim <> "" Then cmdOK.Enabled = True
+        ' A change enables OK once the name is filled in. Nothing here disables it again.
+        If txtTen.Text.Trim <> "" Then cmdOK.Enabled = True
 
     End Sub
 

@@ -34,8 +34,8 @@ Partial Class frmKhachHang1
     Friend WithEvents lblGiamDoc As System.Windows.Forms.Label
     Public WithEvents txtMa As System.Windows.Forms.TextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents cmdOk As System.Windows.Forms.Button
-    Friend WithEvents cmdCancel As System.Windows.Forms.Button
+    Public WithEvents cmdOk As System.Windows.Forms.Button
+    Public WithEvents cmdCancel As System.Windows.Forms.Button
     Friend WithEvents lblGeoCode As System.Windows.Forms.Label
     Friend WithEvents lblEmail As System.Windows.Forms.Label
     Friend WithEvents lblWebSite As System.Windows.Forms.Label
@@ -54,7 +54,7 @@ Partial Class frmKhachHang1
     Public WithEvents txtWebSite As System.Windows.Forms.TextBox
     Public WithEvents txtGeoCode As System.Windows.Forms.TextBox
     Public WithEvents txtDiaChiText As System.Windows.Forms.TextBox
-    Friend WithEvents cmdNone As System.Windows.Forms.Button
+    Public WithEvents cmdNone As System.Windows.Forms.Button
     Friend WithEvents lblFax As System.Windows.Forms.Label
     Friend WithEvents lblStore4 As System.Windows.Forms.Label
     Friend WithEvents lblStore3 As System.Windows.Forms.Label

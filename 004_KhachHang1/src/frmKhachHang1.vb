@@ -156,8 +156,8 @@ Partial Friend Class frmKhachHang1
                 Case sender Is cboNguoiDung
                     mvarObjCurrent.NguoiDung = CType(cboNguoiDung.SelectedItem, BSNguoiDung)
             End Select
-            ' Any combo selection enables Ok, even while the name is blank.
-            Me.cmdOk.Enabled = True
+            ' A combo selection enables Ok once the name is filled in.
+            If Me.txtTen.Text.Trim <> "" Then Me.cmdOk.Enabled = True
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, mObject.Title, _
                                     MessageBoxButtons.OK, MessageBoxIcon.Error)
