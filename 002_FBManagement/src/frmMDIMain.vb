@@ -271,7 +271,7 @@ Partial Public Class frmMDIMain
         If lvListview.SelectedItems.Count = 0 Then Exit Sub
         Dim mObj As KhachHang1.BLKhachHang1 = TryCast(lvListview.SelectedItems(0).Tag, KhachHang1.BLKhachHang1)
         If mObj Is Nothing Then Exit Sub
-        If mObj.Show(LoadFlagTypes(), mObj.Ten) AndAlso mObj.Save() Then mObj.ShowToListView(lvListview.SelectedItems(0))
+        If mObj.Show(LoadFlagTypes(), "Khách hàng") AndAlso mObj.Save() Then mObj.ShowToListView(lvListview.SelectedItems(0))
     End Sub
 #End Region
 

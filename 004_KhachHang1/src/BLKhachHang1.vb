@@ -272,8 +272,11 @@ Public Class BLKhachHang1
             '-------------------------------------
             ' Load other properties
             '-------------------------------------
+            mvarDiaChi.DBWork = MyBase.DBWork
             mvarDiaChi.Load()
+            mvarFlagType.DBWork = MyBase.DBWork
             mvarFlagType.Load()
+            mvarNguoiDung.DBWork = MyBase.DBWork
             mvarNguoiDung.Load()
 
             ' To avoid SQL resource.

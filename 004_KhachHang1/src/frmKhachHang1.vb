@@ -152,7 +152,8 @@ Partial Friend Class frmKhachHang1
                 Case sender Is cboDiaChi
                     mvarObjCurrent.DiaChi = CType(cboDiaChi.SelectedItem, BLDiaChi)
                 Case sender Is cboFlagType
-                    mvarObjCurrent.FlagType = CType(cboFlagType.SelectedItem, BLIndex)
+                    ' A cleared combo (a fresh record) keeps the record's own flag type object.
+                    If Not cboFlagType.SelectedItem Is Nothing Then mvarObjCurrent.FlagType = CType(cboFlagType.SelectedItem, BLIndex)
                 Case sender Is cboNguoiDung
                     mvarObjCurrent.NguoiDung = CType(cboNguoiDung.SelectedItem, BSNguoiDung)
             End Select

@@ -37,7 +37,7 @@ Public Class SqlEngine
     End Sub
 
     ''' <summary>Runs a SQL batch; a CREATE PROCEDURE is kept for RPC calls.</summary>
-    Public Function RunBatch(ByVal sql As String) As List(Of StatementResult)
+    Public Function RunBatch(ByVal sql As String, Optional ByVal params As Dictionary(Of String, Object) = Nothing) As List(Of StatementResult)
         SyncLock mLock
             Dim m As Match = Regex.Match(sql, "^\s*CREATE\s+PROC(EDURE)?\s+([\w\.\[\]]+)", RegexOptions.IgnoreCase)
             If m.Success Then
@@ -50,7 +50,7 @@ Public Class SqlEngine
             End If
             Dim results As New List(Of StatementResult)
             For Each stmt As String In SplitStatements(sql)
-                results.Add(RunStatement(stmt, New Dictionary(Of String, Object)))
+                results.Add(RunStatement(stmt, If(params, New Dictionary(Of String, Object))))
             Next
             Return results
         End SyncLock

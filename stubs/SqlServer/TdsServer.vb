@@ -129,14 +129,26 @@ Public Module TdsServer
         Dim name As String = If(nameLen = &HFFFF, "#" & r.U16(), r.Chars(nameLen))
         r.U16() ' option flags
         Dim args As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        Dim stmt As Object = Nothing
         While Not r.AtEnd
             Dim pname As String = r.Chars(r.U8())
             r.U8() ' status flags
-            args(pname) = r.TypedValue()
+            Dim value As Object = r.TypedValue()
+            ' sp_executesql (ID 10) first sends the statement and the parameters' declaration.
+            If name = "#10" AndAlso (stmt Is Nothing OrElse pname = "" OrElse pname = "@params") Then
+                If stmt Is Nothing Then stmt = value
+            Else
+                args(pname) = value
+            End If
         End While
         Try
             Dim outputs As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-            Dim results = mEngine.RunProcedure(name, args, outputs)
+            Dim results As List(Of StatementResult)
+            If stmt IsNot Nothing Then
+                results = mEngine.RunBatch(CStr(stmt), args)
+            Else
+                results = mEngine.RunProcedure(name, args, outputs)
+            End If
             For Each res In results
                 w.Result(res, &HFF, 1)
             Next
