@@ -13,4 +13,4 @@ trap 'kill $server 2>/dev/null; rm -f "$db"' EXIT
 sed -i "s/127\.0\.0\.1,[0-9]*/127.0.0.1,$port/" tests/bin/Debug/net48/Tests.dll.config
 for i in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/$port) 2>/dev/null && break; sleep 0.2; done
 timeout 1500 xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
-  tests/bin/Debug/net48/Tests.dll -parallel none -noshadow
+  tests/bin/Debug/net48/Tests.dll -parallel none -noshadow "$@"

@@ -279,3 +279,27 @@ CREATE PROCEDURE SYS_TheoDoiHanhDong_Insert @mvarID int OUTPUT, @mvarParent int,
 INSERT INTO SYS_TheoDoiHanhDong (Parent, ObjectID, ActionID, TableID, NgayThang) VALUES (@mvarParent, @mvarObjectID, @mvarActionID, @mvarTableID, @mvarNgayThang);
 SET @mvarID = @@IDENTITY;
 GO
+
+-- Goods and services (BLKVatTu60) and the norm lines of dishes (BLDinhMucMonAn)
+CREATE TABLE DMUC_CHHangHoaDichVu (ID int IDENTITY(1,1) PRIMARY KEY, Ma nvarchar(20), Ten nvarchar(100), DonGia float, NhomHang int)
+GO
+CREATE PROCEDURE DMUC_CHHangHoaDichVu_Load_All AS
+SELECT h.ID, h.Ma, h.Ten, h.DonGia, n.ID, n.Ma, n.Ten, n.Parent FROM DMUC_CHHangHoaDichVu h LEFT JOIN DMUC_CHNhomHang n ON n.ID = h.NhomHang ORDER BY h.Ma;
+GO
+CREATE PROCEDURE DMUC_CHHangHoaDichVu_Insert @mvarID int OUTPUT, @mvarMa nvarchar(20), @mvarTen nvarchar(100), @mvarDonGia float, @mvarNhomHang int AS
+INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, DonGia, NhomHang) VALUES (@mvarMa, @mvarTen, @mvarDonGia, @mvarNhomHang);
+SET @mvarID = @@IDENTITY;
+GO
+CREATE PROCEDURE DMUC_CHHangHoaDichVu_Update @mvarID int, @mvarMa nvarchar(20), @mvarTen nvarchar(100), @mvarDonGia float, @mvarNhomHang int AS
+UPDATE DMUC_CHHangHoaDichVu SET Ma = @mvarMa, Ten = @mvarTen, DonGia = @mvarDonGia, NhomHang = @mvarNhomHang WHERE ID = @mvarID;
+GO
+
+CREATE TABLE DMUC_CHDinhMucSanPham (ID int IDENTITY(1,1) PRIMARY KEY, Parent int, HangHoa int, SoLuong float, DonGia float, ThanhTien float, GhiChu nvarchar(255), NguoiDung int, NguoiDung2 int)
+GO
+CREATE PROCEDURE DMUC_CHDinhMucSanPham_Insert @mvarID int OUTPUT, @mvarParent int, @mvarHangHoa int, @mvarSoLuong float, @mvarDonGia float, @mvarThanhTien float, @mvarGhiChu nvarchar(255), @mvarNguoiDung int, @mvarNguoiDung2 int AS
+INSERT INTO DMUC_CHDinhMucSanPham (Parent, HangHoa, SoLuong, DonGia, ThanhTien, GhiChu, NguoiDung, NguoiDung2) VALUES (@mvarParent, @mvarHangHoa, @mvarSoLuong, @mvarDonGia, @mvarThanhTien, @mvarGhiChu, @mvarNguoiDung, @mvarNguoiDung2);
+SET @mvarID = @@IDENTITY;
+GO
+CREATE PROCEDURE DMUC_CHDinhMucSanPham_Update @mvarID int, @mvarParent int, @mvarHangHoa int, @mvarSoLuong float, @mvarDonGia float, @mvarThanhTien float, @mvarGhiChu nvarchar(255), @mvarNguoiDung int, @mvarNguoiDung2 int AS
+UPDATE DMUC_CHDinhMucSanPham SET Parent = @mvarParent, HangHoa = @mvarHangHoa, SoLuong = @mvarSoLuong, DonGia = @mvarDonGia, ThanhTien = @mvarThanhTien, GhiChu = @mvarGhiChu, NguoiDung = @mvarNguoiDung, NguoiDung2 = @mvarNguoiDung2 WHERE ID = @mvarID;
+GO

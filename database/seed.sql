@@ -21,3 +21,16 @@ INSERT INTO SYS_NguoiDung (UserName) VALUES (N'user');
 INSERT INTO SYS_NguoiDungQuyen (NguoiDung, Quyen) VALUES (1, 55);
 INSERT INTO SYS_NguoiDungQuyen (NguoiDung, Quyen) VALUES (1, 96);
 GO
+
+INSERT INTO DMUC_CHNhomHang (Ma, Ten, Parent) VALUES (N'M', N'Món ăn', 0);
+INSERT INTO DMUC_CHNhomHang (Ma, Ten, Parent) VALUES (N'NL', N'Nguyên liệu', 0);
+INSERT INTO DMUC_CHNhomHang (Ma, Ten, Parent) VALUES (N'OF', N'Open Food', 0);
+INSERT INTO DMUC_CHNhomHang (Ma, Ten, Parent) VALUES (N'OB', N'Open Beverage', 0);
+INSERT INTO DMUC_CHNhomHang (Ma, Ten, Parent) VALUES (N'OM', N'Open Miscellaneous', 0);
+INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, DonGia, NhomHang) VALUES (N'PHO', N'Phở bò', 50000, 1);
+INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, DonGia, NhomHang) VALUES (N'COM', N'Cơm rang', 45000, 1);
+INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, DonGia, NhomHang) VALUES (N'NL-BANH', N'Bánh phở', 20000, 2);
+INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, DonGia, NhomHang) VALUES (N'NL-BO', N'Thịt bò', 250000, 2);
+INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, DonGia, NhomHang) VALUES (N'NL-HANH', N'Hành lá', 30000, 2);
+INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, DonGia, NhomHang) VALUES (N'OF-1', N'Open food', 0, 3);
+GO

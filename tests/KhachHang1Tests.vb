@@ -50,10 +50,7 @@ Public Class KhachHang1Tests
             NewCustomer(c, "KH-E01", "Tên cũ")
         End Using
         UI.Click(UI.MenuItem("mnuToolsKhachHangFind"))
-        Dim box As Form = UI.WaitForm(Function(f) f.Controls.Find("txtMa", True).Length = 0 AndAlso f.Controls.OfType(Of TextBox).Any())
-        UI.OnUI(Sub() box.Controls.OfType(Of TextBox).First().Text = "KH-E")
-        UI.Begin(Sub() box.AcceptButton.PerformClick())
-        UI.WaitClosed(box)
+        UI.AnswerInputBox("KH-E")
         Dim lv As ListView = UI.OnUI(Function() UI.Main.Controls.OfType(Of ListView).First())
         Assert.Equal("KH-E01", UI.OnUI(Function() lv.Items(0).Text))
 

@@ -110,11 +110,7 @@ Public Module UI
         Dim box As Form = WaitForm(AddressOf IsMessageBox)
         Dim text As String = MessageText(box)
         OnUI(Sub()
-                 If result = DialogResult.None Then
-                     box.Controls.OfType(Of Button).First().PerformClick()
-                 Else
-                     box.DialogResult = result
-                 End If
+                 box.Controls.OfType(Of Button).First(Function(b) result = DialogResult.None OrElse b.Text.Replace("&", "") = result.ToString).PerformClick()
              End Sub)
         WaitClosed(box)
         Return text
@@ -124,9 +120,13 @@ Public Module UI
         Return CStr(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
     End Function
 
-    Public Function OpenMessages() As Integer
-        Return Application.OpenForms.Cast(Of Form).Count(AddressOf IsMessageBox)
-    End Function
+    ''' <summary>Types the text into the programme's InputBox and presses its OK.</summary>
+    Public Sub AnswerInputBox(ByVal text As String)
+        Dim box As Form = WaitForm(Function(f) Not f.Name.StartsWith("frm") AndAlso Not IsMessageBox(f) AndAlso f.Controls.OfType(Of TextBox).Any())
+        OnUI(Sub() box.Controls.OfType(Of TextBox).First().Text = text)
+        Begin(Sub() box.AcceptButton.PerformClick())
+        WaitClosed(box)
+    End Sub
 
     Public Function Ctl(Of T As Control)(ByVal f As Form, ByVal name As String) As T
         Return CType(f.Controls.Find(name, True)(0), T)

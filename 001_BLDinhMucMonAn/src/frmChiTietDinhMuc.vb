@@ -407,7 +407,7 @@ ShowError:
             Else
                 mObjDV.DBWork = mvarObjCurrent.DBWork
             End If
-            mObjDV.DataIOMethod = BLData60.BNHEnumData.BNHDatabeseIOMethod.DataSet
+            mObjDV.DataIOMethod = BLData60.BNHEnumData.BNHDatabeseIOMethod.BNHDataSet
 
             ' Group OM must exist in DMUC_CHNhomHang, or nothing is created.
             Dim mObjNhom As New BLData60.BLMaTenParent("DMUC_CHNhomHang")

@@ -18,6 +18,7 @@ Partial Public Class frmMDIMain
         Me.mnuSMTools = New Xceed.SmartUI.Controls.MenuBar.MainMenuItem
         Me.mnuToolsKhachHangNew = New Xceed.SmartUI.Controls.MenuBar.MenuItem
         Me.mnuToolsKhachHangFind = New Xceed.SmartUI.Controls.MenuBar.MenuItem
+        Me.mnuToolNormOfMeals = New Xceed.SmartUI.Controls.MenuBar.MenuItem
         Me.lvListview = New System.Windows.Forms.ListView
         Me.mnuContext = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mnuContextShow = New System.Windows.Forms.ToolStripMenuItem
@@ -32,7 +33,7 @@ Partial Public Class frmMDIMain
         '
         'mnuSMTools
         '
-        Me.mnuSMTools.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuToolsKhachHangNew, Me.mnuToolsKhachHangFind})
+        Me.mnuSMTools.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuToolsKhachHangNew, Me.mnuToolsKhachHangFind, Me.mnuToolNormOfMeals})
         Me.mnuSMTools.Name = "mnuSMTools"
         Me.mnuSMTools.Text = "&Tools"
         '
@@ -45,6 +46,11 @@ Partial Public Class frmMDIMain
         '
         Me.mnuToolsKhachHangFind.Name = "mnuToolsKhachHangFind"
         Me.mnuToolsKhachHangFind.Text = "&Find customers by code..."
+        '
+        'mnuToolNormOfMeals
+        '
+        Me.mnuToolNormOfMeals.Name = "mnuToolNormOfMeals"
+        Me.mnuToolNormOfMeals.Text = "&Norm of meals..."
         '
         'lvListview
         '

@@ -273,6 +273,26 @@ Partial Public Class frmMDIMain
         If mObj Is Nothing Then Exit Sub
         If mObj.Show(LoadFlagTypes(), "Khách hàng") AndAlso mObj.Save() Then mObj.ShowToListView(lvListview.SelectedItems(0))
     End Sub
+
+    Private Sub mnuToolNormOfMeals_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolNormOfMeals.Click
+        Dim sMa As String = InputBox("Mã món ăn:", Me.Text)
+        If sMa.Trim = "" Then Exit Sub
+        Dim mColHangHoa As New BLKVatTu60.BLColVatTu1("DMUC_CHHangHoaDichVu")
+        mColHangHoa.DBWork = modMain.DBWork
+        mColHangHoa.LoadAll()
+        Dim mMonAn As BLKVatTu60.BLVatTu1 = mColHangHoa.Cast(Of BLKVatTu60.BLVatTu1).FirstOrDefault(Function(h) h.Ma = sMa.Trim)
+        If mMonAn Is Nothing Then
+            MessageBox.Show("Món ăn " & sMa.Trim & " không tồn tại", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+        Dim mColNhomHang As New BLColMaTenParent("DMUC_CHNhomHang")
+        mColNhomHang.DBWork = modMain.DBWork
+        mColNhomHang.LoadAll()
+        Dim mColDinhMuc As New BLColDinhMucSanPham("DMUC_CHDinhMucSanPham")
+        mColDinhMuc.DBWork = modMain.DBWork
+        mColDinhMuc.Title = Me.Text
+        mColDinhMuc.InputData(mColHangHoa, mColNhomHang, modMain.UserLogin, mMonAn, "Định mức: " & mMonAn.Ten)
+    End Sub
 #End Region
 
 End Class
