@@ -303,3 +303,10 @@ GO
 CREATE PROCEDURE DMUC_CHDinhMucSanPham_Update @mvarID int, @mvarParent int, @mvarHangHoa int, @mvarSoLuong float, @mvarDonGia float, @mvarThanhTien float, @mvarGhiChu nvarchar(255), @mvarNguoiDung int, @mvarNguoiDung2 int AS
 UPDATE DMUC_CHDinhMucSanPham SET Parent = @mvarParent, HangHoa = @mvarHangHoa, SoLuong = @mvarSoLuong, DonGia = @mvarDonGia, ThanhTien = @mvarThanhTien, GhiChu = @mvarGhiChu, NguoiDung = @mvarNguoiDung, NguoiDung2 = @mvarNguoiDung2 WHERE ID = @mvarID;
 GO
+
+-- The hotel's rooms (BLFOPhong05)
+CREATE TABLE DMUC_FOPhong (ID int IDENTITY(1,1) PRIMARY KEY, So nvarchar(10))
+GO
+CREATE PROCEDURE DMUC_FOPhong_Load_All AS
+SELECT So FROM DMUC_FOPhong ORDER BY So;
+GO

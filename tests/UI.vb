@@ -98,7 +98,7 @@ Public Module UI
             If Not OnUI(Function() f.Visible) Then Return
             Thread.Sleep(100)
         Next
-        Throw New TimeoutException(f.Name & " stays open")
+        Throw New TimeoutException(f.Name & " stays open; messages: " & String.Join(" | ", Application.OpenForms.Cast(Of Form).Where(AddressOf IsMessageBox).Select(AddressOf MessageText)))
     End Sub
 
     Private Function IsMessageBox(ByVal f As Form) As Boolean

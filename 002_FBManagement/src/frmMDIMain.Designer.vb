@@ -11,6 +11,9 @@ Partial Public Class frmMDIMain
 
     Friend WithEvents mnuToolsKhachHangNew As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents mnuToolsKhachHangFind As Xceed.SmartUI.Controls.MenuBar.MenuItem
+    Friend WithEvents mnuToolsCheckIn As Xceed.SmartUI.Controls.MenuBar.MenuItem
+    Friend WithEvents mnuToolsCheckOut As Xceed.SmartUI.Controls.MenuBar.MenuItem
+    Friend WithEvents mnuToolsChuyenPhong As Xceed.SmartUI.Controls.MenuBar.MenuItem
 
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
@@ -19,6 +22,10 @@ Partial Public Class frmMDIMain
         Me.mnuToolsKhachHangNew = New Xceed.SmartUI.Controls.MenuBar.MenuItem
         Me.mnuToolsKhachHangFind = New Xceed.SmartUI.Controls.MenuBar.MenuItem
         Me.mnuToolNormOfMeals = New Xceed.SmartUI.Controls.MenuBar.MenuItem
+        Me.mnuToolsCheckIn = New Xceed.SmartUI.Controls.MenuBar.MenuItem
+        Me.mnuToolsCheckOut = New Xceed.SmartUI.Controls.MenuBar.MenuItem
+        Me.mnuToolsChuyenPhong = New Xceed.SmartUI.Controls.MenuBar.MenuItem
+        Me.mnuSMToolsSearchInHouse = New Xceed.SmartUI.Controls.MenuBar.MenuItem
         Me.lvListview = New System.Windows.Forms.ListView
         Me.mnuContext = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mnuContextShow = New System.Windows.Forms.ToolStripMenuItem
@@ -33,7 +40,7 @@ Partial Public Class frmMDIMain
         '
         'mnuSMTools
         '
-        Me.mnuSMTools.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuToolsKhachHangNew, Me.mnuToolsKhachHangFind, Me.mnuToolNormOfMeals})
+        Me.mnuSMTools.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuToolsKhachHangNew, Me.mnuToolsKhachHangFind, Me.mnuToolNormOfMeals, Me.mnuToolsCheckIn, Me.mnuToolsCheckOut, Me.mnuToolsChuyenPhong, Me.mnuSMToolsSearchInHouse})
         Me.mnuSMTools.Name = "mnuSMTools"
         Me.mnuSMTools.Text = "&Tools"
         '
@@ -51,6 +58,26 @@ Partial Public Class frmMDIMain
         '
         Me.mnuToolNormOfMeals.Name = "mnuToolNormOfMeals"
         Me.mnuToolNormOfMeals.Text = "&Norm of meals..."
+        '
+        'mnuToolsCheckIn
+        '
+        Me.mnuToolsCheckIn.Name = "mnuToolsCheckIn"
+        Me.mnuToolsCheckIn.Text = "Group check-&in..."
+        '
+        'mnuToolsCheckOut
+        '
+        Me.mnuToolsCheckOut.Name = "mnuToolsCheckOut"
+        Me.mnuToolsCheckOut.Text = "Group check-&out..."
+        '
+        'mnuToolsChuyenPhong
+        '
+        Me.mnuToolsChuyenPhong.Name = "mnuToolsChuyenPhong"
+        Me.mnuToolsChuyenPhong.Text = "&Room move..."
+        '
+        'mnuSMToolsSearchInHouse
+        '
+        Me.mnuSMToolsSearchInHouse.Name = "mnuSMToolsSearchInHouse"
+        Me.mnuSMToolsSearchInHouse.Text = "Search &in-house guest by room..."
         '
         'lvListview
         '

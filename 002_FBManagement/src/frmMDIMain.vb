@@ -293,6 +293,59 @@ Partial Public Class frmMDIMain
         mColDinhMuc.Title = Me.Text
         mColDinhMuc.InputData(mColHangHoa, mColNhomHang, modMain.UserLogin, mMonAn, "Định mức: " & mMonAn.Ten)
     End Sub
+
+    Private mvarCheckInOut As SmallFO.ShowCheckInOut
+
+    ''' <summary>
+    ''' The front office's check-in, check-out and room move, set up once with the connection and
+    ''' catalogs; the rooms each call returns stay in it.
+    ''' </summary>
+    Private Function CheckInOut() As SmallFO.ShowCheckInOut
+        If mvarCheckInOut Is Nothing Then
+            mvarCheckInOut = New SmallFO.ShowCheckInOut
+            mvarCheckInOut.SqlConnect = modMain.DBWork
+            mvarCheckInOut.IsShowDialog = True
+            mvarCheckInOut.LoaiKhachs = New BLColIndex("DMUC_FOGuestType")
+            mvarCheckInOut.LoaiKhachs.DBWork = modMain.DBWork
+            mvarCheckInOut.LoaiKhachs.LoadAll()
+            mvarCheckInOut.GioiTinhs = New BLColIndex("DMUC_CHGioiTinh")
+            mvarCheckInOut.GioiTinhs.DBWork = modMain.DBWork
+            mvarCheckInOut.GioiTinhs.LoadAll()
+            mvarCheckInOut.LoaiPhongs = New BLColMaTenParent("DMUC_FOLoaiPhong")
+            mvarCheckInOut.LoaiPhongs.DBWork = modMain.DBWork
+            mvarCheckInOut.LoaiPhongs.LoadAll()
+        End If
+        Return mvarCheckInOut
+    End Function
+
+    Private Sub mnuToolsCheckIn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsCheckIn.Click
+        Dim mColPhong As New BLFOPhong05.BFOColPhong
+        mColPhong.DBWork = modMain.DBWork
+        mColPhong.LoadAll()
+        CheckInOut().ListPhongs = mColPhong
+        CheckInOut().ShowCheckIn()
+    End Sub
+
+    Private Sub mnuToolsCheckOut_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsCheckOut.Click
+        CheckInOut().ShowCheckOut()
+    End Sub
+
+    Private Sub mnuToolsChuyenPhong_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsChuyenPhong.Click
+        CheckInOut().ShowChuyenPhong()
+    End Sub
+
+    Private Sub mnuSMToolsSearchInHouse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSMToolsSearchInHouse.Click
+        Dim sPhong As String = InputBox("Số phòng:", Me.Text)
+        If sPhong.Trim = "" Then Exit Sub
+        Dim oFind As New SmallFO.clsReturnMethod
+        oFind.SQLConnect = modMain.DBWork
+        Dim oKhach As SmallFO.clsDATA_FOKhach = oFind.ReturnKhachByPhong(CInt(Val(sPhong)))
+        If oKhach Is Nothing Then
+            MessageBox.Show("Phòng " & sPhong.Trim & " không có khách", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            MessageBox.Show("Phòng " & oKhach.SoPhong & ": " & oKhach.TenKhach, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
+    End Sub
 #End Region
 
 End Class

@@ -315,8 +315,8 @@ Public Class clsDATA_FODoan
         Set(ByVal Value As PublicDefine.enumStyleSave)
             ' Updated followed by Deleted becomes Deleted_Updated, so the pending update is not
             ' lost. Any other value simply replaces the old one.
-            If m_styleSave = PublicDefine.enumStyleSave.Updated And Value = PublicDefine.enumStyleSave.Deleted Then
-                m_styleSave = PublicDefine.enumStyleSave.Deleted_Updated
+            If m_styleSave = PublicDefine.enumStyleSave.enStyleSave_Update And Value = PublicDefine.enumStyleSave.enStyleSave_Delete Then
+                m_styleSave = PublicDefine.enumStyleSave.enStyleSave_Delete
             Else
                 m_styleSave = Value
             End If
@@ -485,8 +485,8 @@ Public Class clsDATA_FODoan
     Public Overrides Property FlagLive() As Boolean
         Get
             ' A record counts as live unless it is Deleted or Deleted_Updated.
-            Return m_styleSave <> PublicDefine.enumStyleSave.Deleted_Updated And _
-            m_styleSave <> PublicDefine.enumStyleSave.Deleted
+            Return m_styleSave <> PublicDefine.enumStyleSave.enStyleSave_Delete And _
+            m_styleSave <> PublicDefine.enumStyleSave.enStyleSave_Delete
         End Get
         Set(ByVal Value As Boolean)
 

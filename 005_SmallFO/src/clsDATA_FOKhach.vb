@@ -504,8 +504,8 @@ Public Class clsDATA_FOKhach
         End Get
         Set(ByVal Value As enumStyleSave)
             ' Khi Insert hoac Update thi xem nhu la action Insert
-            If m_styleSave = enumStyleSave.Insert And Value = enumStyleSave.Update Then
-                m_styleSave = enumStyleSave.InsertMaster
+            If m_styleSave = enumStyleSave.enStyleSave_New And Value = enumStyleSave.enStyleSave_Update Then
+                m_styleSave = enumStyleSave.enStyleSave_Update
             Else
                 m_styleSave = Value
             End If
@@ -805,7 +805,7 @@ Public Class clsDATA_FOKhach
         Get
             ' False only for InsertMaster and Update, and True for every other save style. The
             ' setter discards its value, so this can only be changed through StyleSave.
-            FlagLive = ((m_styleSave <> enumStyleSave.InsertMaster) And (m_styleSave <> enumStyleSave.Update))
+            FlagLive = ((m_styleSave <> enumStyleSave.enStyleSave_Update) And (m_styleSave <> enumStyleSave.enStyleSave_Update))
         End Get
         Set(ByVal Value As Boolean)
 

@@ -71,7 +71,7 @@ Public Class clsDMUC_CHDonViTienTe
     Public Overrides Property FlagLive() As Boolean
         Get
             ' Rows in StyleNo or StyleDelete count as not live.
-            Return (m_styleSave <> enumStyleSave.StyleNo And m_styleSave <> enumStyleSave.StyleDelete)
+            Return (m_styleSave <> enumStyleSave.enStyleSave_NewDel And m_styleSave <> enumStyleSave.enStyleSave_Delete)
         End Get
         Set(ByVal Value As Boolean)
         End Set
@@ -144,8 +144,8 @@ Public Class clsDMUC_CHDonViTienTe
         Set(ByVal Value As enumStyleSave)
             ' A row that was new and is then deleted becomes StyleNo, so no SQL is sent for a row
             ' that was never inserted.
-            If (m_styleSave = enumStyleSave.StyleNew) And (Value = enumStyleSave.StyleDelete) Then
-                m_styleSave = enumStyleSave.StyleNo
+            If (m_styleSave = enumStyleSave.enStyleSave_New) And (Value = enumStyleSave.enStyleSave_Delete) Then
+                m_styleSave = enumStyleSave.enStyleSave_NewDel
             Else
                 m_styleSave = Value
             End If

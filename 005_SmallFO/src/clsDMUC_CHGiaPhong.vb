@@ -100,7 +100,7 @@ Public Class clsDMUC_CHGiaPhong
 		Get
 			' Only records that are neither enStyleNone nor enStyleDeleted are live. The setter
 			' ignores assignments.
-			FlagLive = (m_styleSave <> enumStyleSave.enStyleNone) And (m_styleSave <> enumStyleSave.enStyleDeleted)
+			FlagLive = (m_styleSave <> enumStyleSave.enStyleSave_NewDel) And (m_styleSave <> enumStyleSave.enStyleSave_Delete)
 		End Get
         Set(ByVal Value As Boolean)
             'do nothing
@@ -181,8 +181,8 @@ Public Class clsDMUC_CHGiaPhong
         Set(ByVal Value As PublicDefine.enumStyleSave)
             ' Deleting a record that was never inserted turns it into enStyleNone. No DELETE is
             ' sent, and Save drops the record.
-            If m_styleSave = enumStyleSave.enStyleInsert And Value = enumStyleSave.enStyleDeleted Then
-                m_styleSave = enumStyleSave.enStyleNone
+            If m_styleSave = enumStyleSave.enStyleSave_New And Value = enumStyleSave.enStyleSave_Delete Then
+                m_styleSave = enumStyleSave.enStyleSave_NewDel
             Else
                 m_styleSave = Value
             End If

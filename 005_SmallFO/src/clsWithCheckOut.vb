@@ -114,7 +114,7 @@ Public Class clsWithCheckOut
             With oDataFolio
                 IndexID = IndexID + 1
                 .ID = IndexID
-                .StyleSave = enumStyleSave.enUpdate
+                .StyleSave = enumStyleSave.enStyleSave_New
                 .Key = .ID.ToString
                 .FlagType = 0
                 .Status = 0

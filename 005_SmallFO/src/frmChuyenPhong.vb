@@ -218,7 +218,7 @@ Public Class frmChuyenPhong
                 oItem = CBOGia.SelectedItem
                 ' The price column comes from the price item's own flag, not from the currency
                 ' combo.
-                If oItem.FlagToString = PublicDefine.enumStyleMoney.enStyleVND Then
+                If oItem.FlagToString = enumStyleMoney.enStyleVND Then
                     .GiaPhong = Convert.ToDouble(oItem.giaVND)
                 Else
                     .GiaPhong = Convert.ToDouble(oItem.giaUSD)

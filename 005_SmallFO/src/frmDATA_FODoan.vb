@@ -227,7 +227,7 @@ Public Class frmDATA_FODoan
             InitControl(True, tabThongTinDoan)
             flagInitControl = True
         End If
-        m_CurrDoan.StyleSave = enumStyleSave.enAddNew
+        m_CurrDoan.StyleSave = enumStyleSave.enStyleSave_New
         MaxIDDoan = MaxIDDoan + 1
         m_CurrDoan.ID = MaxIDDoan
         m_CurrDoan.Key = m_CurrDoan.ID.ToString
@@ -465,7 +465,7 @@ Public Class frmDATA_FODoan
                 CheckLoaiTien = enumStyleMoney.enStyleVND
             Else
                 If strValue = "USD" Then
-                    CheckLoaiTien = enumStyleMoney.enStyleUS
+                    CheckLoaiTien = enumStyleMoney.enStyleUSD
                 Else
                     If strValue = "EURO" Then
                         CheckLoaiTien = enumStyleMoney.enStyleEuro
@@ -517,10 +517,10 @@ Public Class frmDATA_FODoan
 	Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
         'xoa doan va xoa tat ca ca khach cua doan
         If Not m_CurrDoan Is Nothing Then
-            m_CurrDoan.StyleSave = enumStyleSave.enDeleted
+            m_CurrDoan.StyleSave = enumStyleSave.enStyleSave_Delete
             Dim mDMChild As clsDATA_FOKhach
             For Each mDMChild In m_CurrDoan.Childrents
-                mDMChild.StyleSave = enumStyleSave.enDeleted
+                mDMChild.StyleSave = enumStyleSave.enStyleSave_Delete
             Next mDMChild
             IndexDoan = IndexDoan - 1
             If IndexDoan = 0 Then
@@ -600,7 +600,7 @@ Public Class frmDATA_FODoan
 
             End If
             With mCurrKhach
-                .StyleSave = enumStyleSave.enAddNew
+                .StyleSave = enumStyleSave.enStyleSave_New
                 MaxIDKhach = MaxIDKhach + 1
                 .ID = MaxIDKhach
                 .Key = (.ID).ToString

@@ -35,7 +35,7 @@ Module modDATA_FODoan
             oDATA_FODoan.Key = oDATA_FODoan.ID
             ' Loaded rows are marked enStyleLoad, so a later Save sends an update rather than an
             ' insert.
-            oDATA_FODoan.StyleSave = enumStyleSave.enStyleLoad
+            oDATA_FODoan.StyleSave = enumStyleSave.enStyleSave_Update
             Load.Add(oDATA_FODoan, oDATA_FODoan.Key)
             oDATA_FODoan = Nothing
         Loop
@@ -59,7 +59,7 @@ Module modDATA_FODoan
                 ReadFromRS2Obj(oRSReader, oDATA_FODoan)
                 oDATA_FODoan.SetDataChange()
                 oDATA_FODoan.Key = oDATA_FODoan.ID
-                oDATA_FODoan.StyleSave = enumStyleSave.enStyleLoad
+                oDATA_FODoan.StyleSave = enumStyleSave.enStyleSave_Update
                 zDATA_FODoans.Add(oDATA_FODoan, oDATA_FODoan.Key)
                 oDATA_FODoan = Nothing
             Loop
@@ -77,13 +77,13 @@ Module modDATA_FODoan
         For Each oDATA_FODoan In oDATA_FODoans
             ' IDNew is passed as 0 for each record, so every insert reads the current maximum ID
             ' again.
-            If oDATA_FODoan.StyleSave <> enumStyleSave.enStyleNone Then
+            If oDATA_FODoan.StyleSave <> enumStyleSave.enStyleSave_NewDel Then
                 SaveDetail(oDATA_FODoan, mSQLConnect, 0, True)
             End If
             ' Only records left in enStyleLoad after saving go into the new collection. Deleted
             ' records and records in enStyleNone are dropped. Inserted ones stay because
             ' SaveDetail switches them to enStyleLoad.
-            If oDATA_FODoan.StyleSave = enumStyleSave.enStyleLoad Then
+            If oDATA_FODoan.StyleSave = enumStyleSave.enStyleSave_Update Then
                 sKey = oDATA_FODoan.Key
                 BAgent.Add(oDATA_FODoan.Copy, sKey)
                 oDATA_FODoan.Key = sKey
@@ -104,7 +104,7 @@ Module modDATA_FODoan
         table = oDATA_FODoan.TableDATA_FODoan.TableDATA_FODoan.szNameTable
         sPrimarykey = oDATA_FODoan.TableDATA_FODoan.TableDATA_FODoan.szID
         Select Case oDATA_FODoan.StyleSave
-            Case enumStyleSave.enStyleInsert
+            Case enumStyleSave.enStyleSave_New
                 ' A nonzero IDNew is taken as the last number used, so a caller passing one
                 ' variable can number several inserts in a row. Example: a stored maximum of 41
                 ' gives new ID 42.
@@ -115,7 +115,7 @@ Module modDATA_FODoan
                 oDATA_FODoan.Key = oDATA_FODoan.ID.ToString
                 ' The ID and state are set before sqlInsert is built, so the inserted row carries
                 ' the new number.
-                oDATA_FODoan.StyleSave = enumStyleSave.enStyleLoad
+                oDATA_FODoan.StyleSave = enumStyleSave.enStyleSave_Update
                 szSQL = oDATA_FODoan.sqlInsert
                 ' Day du lieu vao cac object co quan he cha-con
                 Dim objDATA_FOKhach As clsDATA_FOKhach
@@ -123,7 +123,7 @@ Module modDATA_FODoan
                 For Each objDATA_FOKhach In oDATA_FODoan.Childrents
                     objDATA_FOKhach.Parent = oDATA_FODoan.ID
                 Next
-            Case enumStyleSave.enStyleLoad
+            Case enumStyleSave.enStyleSave_Update
                 szSQL = oDATA_FODoan.sqlUpdate
 
                 ' Day du lieu vao cac object co quan he cha-con
@@ -131,11 +131,11 @@ Module modDATA_FODoan
                 For Each objDATA_FOKhach In oDATA_FODoan.Childrents
                     objDATA_FOKhach.Parent = oDATA_FODoan.ID
                 Next
-            Case enumStyleSave.enStyleDeleted
+            Case enumStyleSave.enStyleSave_Delete
                 szSQL = oDATA_FODoan.sqlDelete
         End Select
         ' A state with no case above leaves szSQL empty, and then nothing is executed.
-        If Trim(szSQL) <> "" And oDATA_FODoan.StyleSave <> enumStyleSave.enStyleNone Then
+        If Trim(szSQL) <> "" And oDATA_FODoan.StyleSave <> enumStyleSave.enStyleSave_NewDel Then
             ExcuteNoQuery(szSQL, mSQLConnect)
             oDATA_FODoan.SetDataChange()
         End If

@@ -26,7 +26,7 @@ Public Module modDATA_FOFolio
             ' UPDATE for them rather than an INSERT.
             A_clsDATA_FOFolio.SetDataChange()
             A_clsDATA_FOFolio.Key = A_clsDATA_FOFolio.ID
-            A_clsDATA_FOFolio.StyleSave = enumStyleSave.SS_UPDATE
+            A_clsDATA_FOFolio.StyleSave = enumStyleSave.enStyleSave_Update
             B_clsDATA_FOFolios.Add(A_clsDATA_FOFolio, A_clsDATA_FOFolio.Key)
             A_clsDATA_FOFolio = Nothing
         End While
@@ -52,7 +52,7 @@ Public Module modDATA_FOFolio
                 ReadFromRS2Obj(rs, A_clsDATA_FOFolio)
                 A_clsDATA_FOFolio.SetDataChange()
                 A_clsDATA_FOFolio.Key = A_clsDATA_FOFolio.ID
-                A_clsDATA_FOFolio.StyleSave = enumStyleSave.SS_UPDATE
+                A_clsDATA_FOFolio.StyleSave = enumStyleSave.enStyleSave_Update
                 B_clsDATA_FOFolios.Add(A_clsDATA_FOFolio, A_clsDATA_FOFolio.Key)
                 A_clsDATA_FOFolio = Nothing
             End While
@@ -75,10 +75,10 @@ Public Module modDATA_FOFolio
         ' Deleted and static records are dropped.
         For Each oDATA_FOFolio In oDATA_FOFolios
 
-            If oDATA_FOFolio.StyleSave <> enumStyleSave.SS_STATIC Then
+            If oDATA_FOFolio.StyleSave <> enumStyleSave.enStyleSave_NewDel Then
                 SaveDetail(oDATA_FOFolio, mSQLConnect, 0, True)
             End If
-            If oDATA_FOFolio.StyleSave = enumStyleSave.SS_UPDATE Then
+            If oDATA_FOFolio.StyleSave = enumStyleSave.enStyleSave_Update Then
                 Dim oTemp As clsDATA_FOFolio
                 oTemp = CType(oDATA_FOFolio.Copy, clsDATA_FOFolio)
                 FTemp.Add(oTemp, oDATA_FOFolio.Key)
@@ -101,7 +101,7 @@ Public Module modDATA_FOFolio
 
         Dim szSQL As String = Nothing
         Select Case oDATA_FOFolio.StyleSave
-            Case enumStyleSave.SS_INSERT
+            Case enumStyleSave.enStyleSave_New
 
                 ' IDNew is ByRef. At 0 it is seeded from the table's maximum ID and then
                 ' incremented and returned, so sequential inserts need one lookup. For example, a
@@ -112,18 +112,18 @@ Public Module modDATA_FOFolio
                 IDNew = IDNew + 1
                 oDATA_FOFolio.ID = IDNew
                 oDATA_FOFolio.Key = oDATA_FOFolio.ID
-                oDATA_FOFolio.StyleSave = enumStyleSave.SS_UPDATE
+                oDATA_FOFolio.StyleSave = enumStyleSave.enStyleSave_Update
                 szSQL = oDATA_FOFolio.sqlInsert
 
-            Case enumStyleSave.SS_UPDATE
+            Case enumStyleSave.enStyleSave_Update
                 szSQL = oDATA_FOFolio.sqlUpdate
 
-            Case enumStyleSave.SS_DELETE
+            Case enumStyleSave.enStyleSave_Delete
                 szSQL = oDATA_FOFolio.sqlDelete
         End Select
         ' States other than insert, update or delete leave szSQL Nothing, which Trim turns into
         ' "", so nothing runs.
-        If Trim(szSQL) <> "" And oDATA_FOFolio.StyleSave <> enumStyleSave.SS_STATIC Then
+        If Trim(szSQL) <> "" And oDATA_FOFolio.StyleSave <> enumStyleSave.enStyleSave_NewDel Then
             ExcuteNoQuery(szSQL, mSQLConnect)
             oDATA_FOFolio.SetDataChange()
         End If

@@ -302,7 +302,7 @@ Public Class clsDATA_FOFolio
         Get
             ' A row counts as live unless it was deleted, whether or not it had been stored.
             ' Assigning this property has no effect.
-            FlagLive = m_styleSave <> enumStyleSave.eNewDeleted And m_styleSave <> enumStyleSave.eDDeleted
+            FlagLive = m_styleSave <> enumStyleSave.enStyleSave_NewDel And m_styleSave <> enumStyleSave.enStyleSave_Delete
         End Get
         Set(ByVal Value As Boolean)
         End Set
@@ -439,10 +439,10 @@ Public Class clsDATA_FOFolio
             ' Xu ly doi tuong xoa cua doi tuong chua cap nhat vao DB
             ' Neu trang thai la eNone ma trang thai moi la xoa (2) thi chuyen thanh trang thai 3
 
-            If m_styleSave = enumStyleSave.eNone And Value = enumStyleSave.eDDeleted Then
+            If m_styleSave = enumStyleSave.enStyleSave_New And Value = enumStyleSave.enStyleSave_Delete Then
                 ' Only the move from eNone is rewritten. Any other current state, or a direct
                 ' assignment of eNewDeleted, stores the value as given.
-                m_styleSave = enumStyleSave.eNewDeleted
+                m_styleSave = enumStyleSave.enStyleSave_NewDel
             Else
                 m_styleSave = Value
             End If

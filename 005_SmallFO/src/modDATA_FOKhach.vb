@@ -92,12 +92,12 @@ Module modDATA_FOKhach
         ' whether a copy is kept. Every other row is dropped from the result.
         oTemp2 = New clsDATA_FOKhachs
         For Each oTemp In oDATA_FOKhachs
-            If oTemp.StyleSave <> enumStyleSave.StyleNotUse Then
+            If oTemp.StyleSave <> enumStyleSave.enStyleSave_NewDel Then
                 ' IDNew is passed as 0, so every insert reads the table's current highest ID
                 ' again.
                 SaveDetail(oTemp, mSQLConnect, 0)
             End If
-            If oTemp.StyleSave = enumStyleSave.StyleUpdate Then
+            If oTemp.StyleSave = enumStyleSave.enStyleSave_Update Then
                 oTempNew = CType(oTemp.Copy, clsDATA_FOKhach)
                 oTemp2.Add(oTempNew, oTemp.Key)
             End If
@@ -122,7 +122,7 @@ Module modDATA_FOKhach
 		szNameTable = oDATA_FOKhach.TableDATA_FOKhach.TableDATA_FOKhach.szNameTable
 		szKey = oDATA_FOKhach.TableDATA_FOKhach.TableDATA_FOKhach.szID
         Select Case oDATA_FOKhach.StyleSave
-            Case enumStyleSave.StyleInsert
+            Case enumStyleSave.enStyleSave_New
                 ' An IDNew of 0 means the highest ID is read from the table. A non-zero value is
                 ' taken as the last ID used. With a highest ID of 41 the row gets 42, and passing
                 ' 42 back gives 43 with no query.
@@ -135,14 +135,14 @@ Module modDATA_FOKhach
                 oDATA_FOKhach.Key = CStr(oDATA_FOKhach.ID)
                 oDATA_FOKhach.StyleSave = 1
                 sSQL = oDATA_FOKhach.sqlInsert()
-            Case enumStyleSave.StyleUpdate
+            Case enumStyleSave.enStyleSave_Update
                 sSQL = oDATA_FOKhach.sqlUpdate
-            Case enumStyleSave.StyleDelete
+            Case enumStyleSave.enStyleSave_Delete
                 sSQL = oDATA_FOKhach.sqlDelete
         End Select
 
         ' sSQL stays empty for any other StyleSave, so nothing is executed.
-        If Trim(sSQL) <> "" And oDATA_FOKhach.StyleSave <> enumStyleSave.StyleNotUse Then
+        If Trim(sSQL) <> "" And oDATA_FOKhach.StyleSave <> enumStyleSave.enStyleSave_NewDel Then
             ExcuteNoQuery(sSQL, mSQLConnect)
             ' If ExcuteNoQuery throws, this is not reached, but the ID and key changed above stay
             ' changed.

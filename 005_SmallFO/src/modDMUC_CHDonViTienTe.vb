@@ -119,7 +119,7 @@ Module modDMUC_CHDonViTienTe
         iStyleSave = oDMUC_CHDonViTienTe.StyleSave
 
         Select Case iStyleSave
-            Case enumStyleSave.StyleNew
+            Case enumStyleSave.enStyleSave_New
                 If IDNew = 0 Then IDNew = getMax_ID(sNameTable, sFieldName, mSQLConnect)
                 IDNew += 1
                 oDMUC_CHDonViTienTe.ID = IDNew
@@ -128,17 +128,17 @@ Module modDMUC_CHDonViTienTe
                 ' The row is marked StyleEdit before the insert is built, so the check below still
                 ' runs the statement. Later saves then update the row instead of inserting it
                 ' again.
-                oDMUC_CHDonViTienTe.StyleSave = enumStyleSave.StyleEdit
+                oDMUC_CHDonViTienTe.StyleSave = enumStyleSave.enStyleSave_Update
 
                 sSQL = oDMUC_CHDonViTienTe.sqlInsert()
-            Case enumStyleSave.StyleEdit
+            Case enumStyleSave.enStyleSave_Update
                 sSQL = oDMUC_CHDonViTienTe.sqlUpdate()
-            Case enumStyleSave.StyleDelete
+            Case enumStyleSave.enStyleSave_Delete
                 sSQL = oDMUC_CHDonViTienTe.sqlDelete()
         End Select
 
         ' StyleNo rows and empty statements send nothing.
-        If Not Trim(sSQL) = "" And Not oDMUC_CHDonViTienTe.StyleSave = enumStyleSave.StyleNo Then
+        If Not Trim(sSQL) = "" And Not oDMUC_CHDonViTienTe.StyleSave = enumStyleSave.enStyleSave_NewDel Then
             ExcuteNoQuery(sSQL, mSQLConnect)
             ' Change flags are cleared after the statement is sent.
             oDMUC_CHDonViTienTe.SetDataChange(False)

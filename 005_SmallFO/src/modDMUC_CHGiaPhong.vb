@@ -21,7 +21,7 @@ Module modDMUC_CHGiaPhong
             ReadFromRS2Obj(oRSReader, oDMUC_CHGiaPhong)
             oDMUC_CHGiaPhong.setDataChange()
 			oDMUC_CHGiaPhong.Key = oDMUC_CHGiaPhong.ID
-			oDMUC_CHGiaPhong.StyleSave = enumStyleSave.enStyleLoad
+			oDMUC_CHGiaPhong.StyleSave = enumStyleSave.enStyleSave_Update
 			Load.Add(oDMUC_CHGiaPhong, oDMUC_CHGiaPhong.Key)
 			oDMUC_CHGiaPhong = Nothing
 		Loop 
@@ -44,7 +44,7 @@ Module modDMUC_CHGiaPhong
                 ReadFromRS2Obj(oRSReader, oDMUC_CHGiaPhong)
                 oDMUC_CHGiaPhong.setDataChange()
                 oDMUC_CHGiaPhong.Key = oDMUC_CHGiaPhong.ID
-                oDMUC_CHGiaPhong.StyleSave = enumStyleSave.enStyleLoad
+                oDMUC_CHGiaPhong.StyleSave = enumStyleSave.enStyleSave_Update
                 zDMUC_CHGiaPhongs.Add(oDMUC_CHGiaPhong, oDMUC_CHGiaPhong.Key)
                 oDMUC_CHGiaPhong = Nothing
             Loop
@@ -66,8 +66,8 @@ Module modDMUC_CHGiaPhong
 		Dim sKey
 		For	Each oDMUC_CHGiaPhong In oDMUC_CHGiaPhongs
 			' IDNew is passed as 0, so each insert reads the current maximum ID.
-			If oDMUC_CHGiaPhong.StyleSave <> enumStyleSave.enStyleNone Then SaveDetail(oDMUC_CHGiaPhong, mADOSQL, 0, True)
-			If oDMUC_CHGiaPhong.StyleSave = enumStyleSave.enStyleLoad Then
+			If oDMUC_CHGiaPhong.StyleSave <> enumStyleSave.enStyleSave_NewDel Then SaveDetail(oDMUC_CHGiaPhong, mADOSQL, 0, True)
+			If oDMUC_CHGiaPhong.StyleSave = enumStyleSave.enStyleSave_Update Then
 				sKey = oDMUC_CHGiaPhong.Key
 				BAgent.Add(oDMUC_CHGiaPhong.Copy, sKey)
 				oDMUC_CHGiaPhong.Key = sKey
@@ -85,21 +85,21 @@ Module modDMUC_CHGiaPhong
         table = oDMUC_CHGiaPhong.TableDMUC_CHGiaPhong.TableDMUC_CHGiaPhong.szNameTable
         sPrimarykey = oDMUC_CHGiaPhong.TableDMUC_CHGiaPhong.TableDMUC_CHGiaPhong.szID
         Select Case oDMUC_CHGiaPhong.StyleSave
-            Case enumStyleSave.enStyleInsert
+            Case enumStyleSave.enStyleSave_New
                 ' A nonzero IDNew is taken as the last number used. Example: a stored maximum of
                 ' 41 gives new ID 42.
                 If IDNew = 0 Then IDNew = getMax_ID(table, sPrimarykey, mADOSQL)
                 IDNew = IDNew + 1
                 oDMUC_CHGiaPhong.ID = IDNew
                 oDMUC_CHGiaPhong.Key = oDMUC_CHGiaPhong.ID
-                oDMUC_CHGiaPhong.StyleSave = enumStyleSave.enStyleLoad
+                oDMUC_CHGiaPhong.StyleSave = enumStyleSave.enStyleSave_Update
                 szSQL = oDMUC_CHGiaPhong.sqlInsert
-            Case enumStyleSave.enStyleLoad
+            Case enumStyleSave.enStyleSave_Update
                 szSQL = oDMUC_CHGiaPhong.sqlUpdate
-            Case enumStyleSave.enStyleDeleted
+            Case enumStyleSave.enStyleSave_Delete
                 szSQL = oDMUC_CHGiaPhong.sqlDelete
         End Select
-        If Trim(szSQL) <> "" And oDMUC_CHGiaPhong.StyleSave <> enumStyleSave.enStyleNone Then
+        If Trim(szSQL) <> "" And oDMUC_CHGiaPhong.StyleSave <> enumStyleSave.enStyleSave_NewDel Then
             ExcuteNoQuery(szSQL, mADOSQL)
             ' With the flags cleared, a repeat update sends nothing until a field changes again.
             oDMUC_CHGiaPhong.setDataChange(False)

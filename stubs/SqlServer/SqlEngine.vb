@@ -127,11 +127,15 @@ Public Class SqlEngine
         Return sql
     End Function
 
-    Private Shared ReadOnly DateFormats As String() = {"d/M/yyyy h:mm:ss tt", "d/M/yyyy H:mm:ss", "d/M/yyyy h:mm tt", "d/M/yyyy H:mm", "d/M/yyyy"}
+    Private Shared ReadOnly DateFormats As String() = {"d/M/yyyy h:mm:ss tt", "d/M/yyyy H:mm:ss", "d/M/yyyy h:mm tt", "d/M/yyyy H:mm", "d/M/yyyy", "h:mm:ss tt", "H:mm:ss"}
 
-    ''' <summary>CONVERT(datetime, 'd/M/yyyy [time]', 103) as the stored text form.</summary>
+    ''' <summary>
+    ''' CONVERT(datetime, '[d/M/yyyy] [time]', 103) as the stored text form; a time alone falls on
+    ''' 1 January 1900, as on SQL Server.
+    ''' </summary>
     Private Shared Function DateLiteral(ByVal m As Match) As String
-        Dim d As Date = Date.ParseExact(m.Groups(1).Value.Trim, DateFormats, CultureInfo.InvariantCulture, DateTimeStyles.AllowWhiteSpaces)
+        Dim d As Date = Date.ParseExact(m.Groups(1).Value.Trim, DateFormats, CultureInfo.InvariantCulture, DateTimeStyles.AllowWhiteSpaces Or DateTimeStyles.NoCurrentDateDefault)
+        If d.Year = 1 Then d = d.AddYears(1899)
         Return "'" & d.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture) & "'"
     End Function
 
