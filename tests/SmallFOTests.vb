@@ -4,7 +4,8 @@ Public Class SmallFOTests
     ''' <summary>Types into a box and moves the focus on, so its Validating runs.</summary>
     Private Shared Sub Enter(ByVal f As Form, ByVal name As String, ByVal text As String, ByVal nextBox As String)
         UI.Type(f, name, text)
-        UI.OnUI(Sub() UI.Ctl(Of Control)(f, nextBox).Focus())
+        UI.Begin(Sub() UI.Ctl(Of Control)(f, nextBox).Focus())
+        Threading.Thread.Sleep(300)
     End Sub
 
     Private Shared Sub SelectText(ByVal f As Form, ByVal combo As String, ByVal text As String)
@@ -79,5 +80,120 @@ Public Class SmallFOTests
         Assert.Equal(500000.0, Khach("GiaPhong", "Nguyễn An"))
         Assert.Equal(1, Khach("Status", "Nguyễn An"))
         Assert.Equal(2, Khach("GioiTInh", "Nguyễn An"))
+    End Sub
+    <Fact>
+    Public Sub CheckOutBillsTheNightsIntoTheFolioAndFreesTheRooms()
+        CheckIn("Đoàn B", 3, {"Lê Cúc", "Phạm Dũng"}, {"103", "104"}, 1)
+        UI.Click(UI.MenuItem("mnuToolsCheckOut"))
+        Dim f As Form = UI.WaitForm("frmListCheckOut")
+        Dim lv As ListView = UI.Ctl(Of ListView)(f, "lvwListCO")
+        UI.OnUI(Sub()
+                    Dim row = lv.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "Đoàn B")
+                    Assert.Equal("103,104", row.SubItems(2).Text)
+                    row.Selected = True
+                    row.Focused = True
+                End Sub)
+        Dim afterNoon As Boolean = CDate(UI.Scalar("SELECT GETDATE()")).Hour >= 16
+        UI.Press(f, "cmdCheckOut")
+        Assert.Contains("103,104", UI.AnswerMessage())
+        Assert.DoesNotContain("Đoàn B", UI.OnUI(Function() lv.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToList()))
+        UI.Press(f, "cmdCancel")
+        UI.WaitClosed(f)
+
+        For Each guest In {"Lê Cúc", "Phạm Dũng"}
+            Dim id = Khach("ID", guest)
+            Assert.Equal(2, Khach("Status", guest))
+            Assert.Equal(3.0, UI.Scalar("SELECT SoLuong FROM DATA_FOFolio WHERE IDKhach = @p0", id))
+            Assert.Equal(700000.0, UI.Scalar("SELECT DonGia FROM DATA_FOFolio WHERE IDKhach = @p0", id))
+            Assert.Equal(If(afterNoon, 2450000.0, 2100000.0), UI.Scalar("SELECT ThanhTien FROM DATA_FOFolio WHERE IDKhach = @p0", id))
+        Next
+        Assert.Equal(2, UI.Scalar("SELECT Status FROM DATA_FODoan WHERE TenDoan = @p0", "Đoàn B"))
+        Dim host = GetType(FBManagement.frmMDIMain).GetField("mvarCheckInOut", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(UI.Main)
+        Assert.Equal({"103", "104"}, CType(host.ListPhongs, IEnumerable).Cast(Of BLFOPhong05.BFOPhong).Select(Function(p) p.So))
+    End Sub
+
+    <Fact>
+    Public Sub RoomMoveBillsTheNightsSoFarAndMovesTheGuest()
+        CheckIn("Đoàn C", 2, {"Hoàng Em"}, {"201"}, 0)
+        UI.Click(UI.MenuItem("mnuToolsChuyenPhong"))
+        Dim f As Form = UI.WaitForm("frmChuyenPhong")
+        Enter(f, "txtPhongCu", "201", "cmdOK")
+        Assert.Equal("Tên khách : Hoàng Em", UI.OnUI(Function() UI.Ctl(Of Label)(f, "lbaTenKhach").Text))
+        UI.Type(f, "txtPhongMoi", "202")
+        SelectText(f, "CBOLoaiPhong", "Superior")
+        UI.OnUI(Sub() UI.Ctl(Of ComboBox)(f, "CBOGia").SelectedIndex = 2)
+        UI.Press(f, "cmdOK")
+        UI.WaitClosed(f)
+        Dim id = Khach("ID", "Hoàng Em")
+        Assert.Equal(2.0, UI.Scalar("SELECT SoLuong FROM DATA_FOFolio WHERE IDKhach = @p0", id))
+        Assert.Equal(1000000.0, UI.Scalar("SELECT ThanhTien FROM DATA_FOFolio WHERE IDKhach = @p0", id))
+        Assert.Equal("201", UI.Scalar("SELECT SoPhong FROM DATA_FOFolio WHERE IDKhach = @p0", id))
+        Assert.Equal(202, Khach("SoPhong", "Hoàng Em"))
+        Assert.Equal(2, Khach("LoaiPhong", "Hoàng Em"))
+        Assert.Equal(1000000.0, Khach("GiaPhong", "Hoàng Em"))
+        Assert.Equal(Date.Today, CDate(Khach("NgayVao", "Hoàng Em")).Date)
+    End Sub
+
+    <Fact>
+    Public Sub InHouseGuestIsFoundByRoom()
+        CheckIn("Đoàn D", 1, {"Vũ Giang"}, {"203"}, 0)
+        UI.Click(UI.MenuItem("mnuSMToolsSearchInHouse"))
+        UI.AnswerInputBox("203")
+        Assert.Contains("Vũ Giang", UI.AnswerMessage())
+        UI.Click(UI.MenuItem("mnuSMToolsSearchInHouse"))
+        UI.AnswerInputBox("204")
+        Assert.Contains("không có khách", UI.AnswerMessage())
+        Dim find As New SmallFO.clsReturnMethod
+        find.SQLConnect = UI.Db()
+        Assert.Null(find.ReturnKhachByPhong(0))
+    End Sub
+
+    <Fact>
+    Public Sub CheckInRefusesAnIncompleteGroupAndUnknownRooms()
+        UI.Click(UI.MenuItem("mnuToolsCheckIn"))
+        Dim f As Form = UI.WaitForm("frmDATA_FODoan")
+        UI.Press(f, "cmdOk")
+        Assert.Equal("Bạn chưa nhập đủ các thông tin của đoàn", UI.AnswerMessage())
+        Enter(f, "txtTenPhong", "104,999", "txtGhiChu")
+        Assert.Equal("Số phòng 999, không tồn tại", UI.AnswerMessage())
+        Enter(f, "txtTenPhong", "204", "txtGhiChu")
+        Dim tabs As TabControl = UI.Ctl(Of TabControl)(f, "TabControl1")
+        For Each box In {"txtSoGPDuLich", "txtDenTu", "txtTruongDoan", "txtSoDT", "txtGhiChu"}
+            UI.Type(f, box, "x")
+        Next
+        UI.OnUI(Sub()
+                    tabs.SelectedIndex = 1
+                    OnClick.Invoke(tabs, {EventArgs.Empty})
+                End Sub)
+        Enter(f, "txtSoPhong", "203", "txtDatCoc")
+        Assert.Equal("Bận hẫy nhập lại số phòng", UI.AnswerMessage())
+        UI.Press(f, "cmdNone")
+        UI.WaitClosed(f)
+        Assert.Equal(0, UI.Scalar("SELECT COUNT(*) FROM DATA_FODoan WHERE SoGPDuLich = @p0", "x"))
+    End Sub
+
+    <Fact>
+    Public Sub SavedRecordsTurnIntoUpdatesAndNewDeletedOnesAreNotSent()
+        Dim folios As New SmallFO.clsDATA_FOFolios
+        For Each dienGiai In {"giữ", "bỏ"}
+            Dim folio As New SmallFO.clsDATA_FOFolio
+            folio.StyleSave = PublicDefine.enumStyleSave.enStyleSave_New
+            folio.DienGiai = dienGiai
+            folio.TGTN = Date.Today : folio.NGayVao = Date.Today : folio.NgayRa = Date.Today
+            folios.Add(folio, dienGiai)
+        Next
+        folios.GetItem("bỏ").StyleSave = PublicDefine.enumStyleSave.enStyleSave_Delete
+        Assert.Equal(PublicDefine.enumStyleSave.enStyleSave_NewDel, folios.GetItem("bỏ").StyleSave)
+        Using c = UI.Db()
+            SmallFO.modDATA_FOFolio.Save(folios, c)
+        End Using
+        Assert.Equal(1, UI.Scalar("SELECT COUNT(*) FROM DATA_FOFolio WHERE DienGiai = @p0", "giữ"))
+        Assert.Equal(0, UI.Scalar("SELECT COUNT(*) FROM DATA_FOFolio WHERE DienGiai = @p0", "bỏ"))
+        Assert.Equal(1L, folios.Count)
+        Dim saved = folios.GetItem(1)
+        Assert.Equal(PublicDefine.enumStyleSave.enStyleSave_Update, saved.StyleSave)
+        Assert.True(folios.Exists(saved.ID.ToString))
+        folios.StyleSave = PublicDefine.enumStyleSave.enStyleSave_Delete
+        Assert.Equal(PublicDefine.enumStyleSave.enStyleSave_Delete, saved.StyleSave)
     End Sub
 End Class
