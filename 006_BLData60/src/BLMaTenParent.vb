@@ -1,5 +1,5 @@
 ''' <summary>
-''' A catalog row with a code, a name and a parent (ID, Ma, Ten, Parent) of the table TableName.
+''' A catalog row with a code and a name (ID, Ma, Ten) of the table TableName.
 ''' </summary>
 Public Class BLMaTenParent
     Inherits ZENLETECBaseDataClass
@@ -7,7 +7,6 @@ Public Class BLMaTenParent
     Private mvarID As Integer
     Private mvarMa As String = ""
     Private mvarTen As String = ""
-    Private mvarParent As Integer
 
     Public Sub New(ByVal Table As String)
         TableName = Table
@@ -40,15 +39,6 @@ Public Class BLMaTenParent
         End Set
     End Property
 
-    Public Property Parent() As Integer
-        Get
-            Return mvarParent
-        End Get
-        Set(ByVal Value As Integer)
-            mvarParent = Value
-        End Set
-    End Property
-
     ''' <summary>
     ''' Reads the row whose code is Ma (TableName_Load_ByMa); ID stays 0 when there is none.
     ''' </summary>
@@ -71,7 +61,6 @@ Public Class BLMaTenParent
         mvarID = IIf(drTmp.IsDBNull(0), 0, drTmp.GetValue(0))
         mvarMa = IIf(drTmp.IsDBNull(1), "", drTmp.GetValue(1))
         mvarTen = IIf(drTmp.IsDBNull(2), "", drTmp.GetValue(2))
-        mvarParent = IIf(drTmp.IsDBNull(3), 0, drTmp.GetValue(3))
     End Sub
 
     Public Overrides Function ToString() As String

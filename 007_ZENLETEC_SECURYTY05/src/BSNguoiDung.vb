@@ -69,8 +69,4 @@ Public Class BSNguoiDung
         If Not bHeld And bShowMessage Then MessageBox.Show(STR_NO_RIGHT, Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Return bHeld
     End Function
-
-    Public Overrides Function ToString() As String
-        Return mvarUserName.Trim
-    End Function
 End Class
