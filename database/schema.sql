@@ -215,7 +215,7 @@ CREATE TABLE DMUC_CHGiaPhong (
 GO
 
 -- Catalogs of the maker's data library (BLData60): rows read as BLIndex (ID, Ten) or
--- BLMaTenParent (ID, Ma, Ten, Parent)
+-- BLMaTenParent (ID, Ma, Ten)
 CREATE TABLE DMUC_CHFlagType (ID int IDENTITY(1,1) PRIMARY KEY, Ten nvarchar(100))
 GO
 CREATE PROCEDURE DMUC_CHFlagType_Load @mvarID int AS
@@ -246,19 +246,19 @@ CREATE PROCEDURE DMUC_CHGioiTinh_Load_All AS
 SELECT ID, Ten FROM DMUC_CHGioiTinh ORDER BY ID;
 GO
 
-CREATE TABLE DMUC_FOLoaiPhong (ID int IDENTITY(1,1) PRIMARY KEY, Ma nvarchar(20), Ten nvarchar(100), Parent int)
+CREATE TABLE DMUC_FOLoaiPhong (ID int IDENTITY(1,1) PRIMARY KEY, Ma nvarchar(20), Ten nvarchar(100))
 GO
 CREATE PROCEDURE DMUC_FOLoaiPhong_Load_All AS
-SELECT ID, Ma, Ten, Parent FROM DMUC_FOLoaiPhong ORDER BY ID;
+SELECT ID, Ma, Ten FROM DMUC_FOLoaiPhong ORDER BY ID;
 GO
 
-CREATE TABLE DMUC_CHNhomHang (ID int IDENTITY(1,1) PRIMARY KEY, Ma nvarchar(20), Ten nvarchar(100), Parent int)
+CREATE TABLE DMUC_CHNhomHang (ID int IDENTITY(1,1) PRIMARY KEY, Ma nvarchar(20), Ten nvarchar(100))
 GO
 CREATE PROCEDURE DMUC_CHNhomHang_Load_All AS
-SELECT ID, Ma, Ten, Parent FROM DMUC_CHNhomHang ORDER BY Ma;
+SELECT ID, Ma, Ten FROM DMUC_CHNhomHang ORDER BY Ma;
 GO
 CREATE PROCEDURE DMUC_CHNhomHang_Load_ByMa @mvarMa nvarchar(20) AS
-SELECT ID, Ma, Ten, Parent FROM DMUC_CHNhomHang WHERE Ma = @mvarMa;
+SELECT ID, Ma, Ten FROM DMUC_CHNhomHang WHERE Ma = @mvarMa;
 GO
 
 -- Users, their rights and the action log (ZENLETEC_SECURYTY05, BSHotelSercurity)
@@ -284,7 +284,7 @@ GO
 CREATE TABLE DMUC_CHHangHoaDichVu (ID int IDENTITY(1,1) PRIMARY KEY, Ma nvarchar(20), Ten nvarchar(100), DonGia float, NhomHang int)
 GO
 CREATE PROCEDURE DMUC_CHHangHoaDichVu_Load_All AS
-SELECT h.ID, h.Ma, h.Ten, h.DonGia, n.ID, n.Ma, n.Ten, n.Parent FROM DMUC_CHHangHoaDichVu h LEFT JOIN DMUC_CHNhomHang n ON n.ID = h.NhomHang ORDER BY h.Ma;
+SELECT h.ID, h.Ma, h.Ten, h.DonGia, n.ID, n.Ma, n.Ten FROM DMUC_CHHangHoaDichVu h LEFT JOIN DMUC_CHNhomHang n ON n.ID = h.NhomHang ORDER BY h.Ma;
 GO
 CREATE PROCEDURE DMUC_CHHangHoaDichVu_Insert @mvarID int OUTPUT, @mvarMa nvarchar(20), @mvarTen nvarchar(100), @mvarDonGia float, @mvarNhomHang int AS
 INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, DonGia, NhomHang) VALUES (@mvarMa, @mvarTen, @mvarDonGia, @mvarNhomHang);

@@ -14,19 +14,19 @@ INSERT INTO DMUC_FOGuestType (Ten) VALUES (N'Khách nội địa');
 INSERT INTO DMUC_FOGuestType (Ten) VALUES (N'Khách quốc tế');
 INSERT INTO DMUC_CHGioiTinh (Ten) VALUES (N'Nam');
 INSERT INTO DMUC_CHGioiTinh (Ten) VALUES (N'Nữ');
-INSERT INTO DMUC_FOLoaiPhong (Ma, Ten, Parent) VALUES (N'STD', N'Standard', 0);
-INSERT INTO DMUC_FOLoaiPhong (Ma, Ten, Parent) VALUES (N'SUP', N'Superior', 0);
+INSERT INTO DMUC_FOLoaiPhong (Ma, Ten) VALUES (N'STD', N'Standard');
+INSERT INTO DMUC_FOLoaiPhong (Ma, Ten) VALUES (N'SUP', N'Superior');
 INSERT INTO SYS_NguoiDung (UserName) VALUES (N'admin');
 INSERT INTO SYS_NguoiDung (UserName) VALUES (N'user');
 INSERT INTO SYS_NguoiDungQuyen (NguoiDung, Quyen) VALUES (1, 55);
 INSERT INTO SYS_NguoiDungQuyen (NguoiDung, Quyen) VALUES (1, 96);
 GO
 
-INSERT INTO DMUC_CHNhomHang (Ma, Ten, Parent) VALUES (N'M', N'Món ăn', 0);
-INSERT INTO DMUC_CHNhomHang (Ma, Ten, Parent) VALUES (N'NL', N'Nguyên liệu', 0);
-INSERT INTO DMUC_CHNhomHang (Ma, Ten, Parent) VALUES (N'OF', N'Open Food', 0);
-INSERT INTO DMUC_CHNhomHang (Ma, Ten, Parent) VALUES (N'OB', N'Open Beverage', 0);
-INSERT INTO DMUC_CHNhomHang (Ma, Ten, Parent) VALUES (N'OM', N'Open Miscellaneous', 0);
+INSERT INTO DMUC_CHNhomHang (Ma, Ten) VALUES (N'M', N'Món ăn');
+INSERT INTO DMUC_CHNhomHang (Ma, Ten) VALUES (N'NL', N'Nguyên liệu');
+INSERT INTO DMUC_CHNhomHang (Ma, Ten) VALUES (N'OF', N'Open Food');
+INSERT INTO DMUC_CHNhomHang (Ma, Ten) VALUES (N'OB', N'Open Beverage');
+INSERT INTO DMUC_CHNhomHang (Ma, Ten) VALUES (N'OM', N'Open Miscellaneous');
 INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, DonGia, NhomHang) VALUES (N'PHO', N'Phở bò', 50000, 1);
 INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, DonGia, NhomHang) VALUES (N'COM', N'Cơm rang', 45000, 1);
 INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, DonGia, NhomHang) VALUES (N'NL-BANH', N'Bánh phở', 20000, 2);

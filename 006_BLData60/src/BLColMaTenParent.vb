@@ -1,5 +1,5 @@
 ''' <summary>
-''' The rows of a code-name-parent catalog (BLMaTenParent), filled by LoadAll from
+''' The rows of a code-name catalog (BLMaTenParent), filled by LoadAll from
 ''' TableName_Load_All.
 ''' </summary>
 Public Class BLColMaTenParent

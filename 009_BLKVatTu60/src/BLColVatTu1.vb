@@ -18,7 +18,7 @@ Public Class BLColVatTu1
     End Sub
 
     ''' <summary>
-    ''' Each row: the item's ID, Ma, Ten, DonGia, then its group's ID, Ma, Ten, Parent.
+    ''' Each row: the item's ID, Ma, Ten, DonGia, then its group's ID, Ma, Ten.
     ''' </summary>
     Public Function LoadAll() As Boolean
         Dim cmd As New SqlClient.SqlCommand(TableName & "_Load_All", DBWork)
