@@ -100,6 +100,7 @@ Public Class DinhMucMonAnTests
     <Fact>
     Public Sub OpenMiscCreatesTheItemAndLogsTheAction()
         Dim f As Form = OpenNorms("PHO")
+        Dim shown As Boolean = UI.OnUI(Function() f.ClientRectangle.Contains(UI.Ctl(Of Button)(f, "cmdOpenMisc").Bounds))
         UI.Press(f, "cmdOpenMisc")
         UI.AnswerMessage(DialogResult.OK)
         Dim item As Form = UI.WaitForm("frmVatTu1")
@@ -113,6 +114,7 @@ Public Class DinhMucMonAnTests
         Assert.Equal("Gia vị thêm", UI.OnUI(Function() UI.Ctl(Of ComboBox)(f, "cboHangHoa").Text))
         Assert.Equal(1, UI.Scalar("SELECT COUNT(*) FROM SYS_TheoDoiHanhDong WHERE ObjectID = @p0 AND ActionID = 96 AND Parent = 1 AND NgayThang IS NOT NULL", id))
         Close(f)
+        Assert.True(shown, "Open Misc lies outside the dialog")
     End Sub
 
     <Fact>

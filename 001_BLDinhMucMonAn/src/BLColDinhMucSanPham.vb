@@ -61,6 +61,7 @@ Namespace DinhMucMonAn
                     .txtGhiChu.Text = ""
                     .cmdOpenMisc.Visible = True
                     .cmdOpenMisc.Enabled = True
+                    .ClientSize = New Size(.ClientSize.Width, .cmdOpenMisc.Bottom + 8)
                     InputData = (.ShowDialog() = DialogResult.OK)
                 End With
                 frmTmp.Dispose()
