@@ -136,7 +136,7 @@ GO
 
 CREATE TABLE DATA_FOKhach (
     ID int PRIMARY KEY,
-    Parent int,
+    Parent int REFERENCES DATA_FODoan (ID) ON DELETE CASCADE,
     TenKhach nvarchar(100),
     NgaySinh datetime,
     GioiTInh int,

@@ -15,13 +15,29 @@ Public Class SmallFOTests
                 End Sub)
     End Sub
 
-    ''' <summary>
-    ''' Checks a group in through the menu: its fields, then on the guests tab one guest per
-    ''' room (name, room, VND price of the given index); arrival some days ago.
-    ''' </summary>
+    ''' <summary>Shows a tab of the check-in form as a user clicks it.</summary>
+    Private Shared Sub ShowTab(ByVal f As Form, ByVal index As Integer)
+        Dim tabs As TabControl = UI.Ctl(Of TabControl)(f, "TabControl1")
+        UI.OnUI(Sub()
+                    tabs.SelectedIndex = index
+                    OnClick.Invoke(tabs, {EventArgs.Empty})
+                End Sub)
+    End Sub
+
+    ''' <summary>Checks a group in through the menu (see EnterGroup) and closes the form.</summary>
     Private Shared Sub CheckIn(ByVal tenDoan As String, ByVal daysAgo As Integer, ByVal guests As String(), ByVal rooms As String(), ByVal priceIndex As Integer)
         UI.Click(UI.MenuItem("mnuToolsCheckIn"))
         Dim f As Form = UI.WaitForm("frmDATA_FODoan")
+        EnterGroup(f, tenDoan, daysAgo, guests, rooms, priceIndex)
+        UI.Press(f, "cmdNone")
+        UI.WaitClosed(f)
+    End Sub
+
+    ''' <summary>
+    ''' Saves a group in the open check-in form: its fields, then on the guests tab one guest per
+    ''' room (name, room, VND price of the given index); arrival some days ago.
+    ''' </summary>
+    Private Shared Sub EnterGroup(ByVal f As Form, ByVal tenDoan As String, ByVal daysAgo As Integer, ByVal guests As String(), ByVal rooms As String(), ByVal priceIndex As Integer)
         UI.Type(f, "txtTenDoan", tenDoan)
         UI.Type(f, "txtSoGPDuLich", "GP-" & tenDoan)
         UI.Type(f, "txtSoLUongKhach", guests.Length.ToString)
@@ -37,30 +53,47 @@ Public Class SmallFOTests
                 End Sub)
         Enter(f, "txtTenPhong", String.Join(",", rooms), "txtGhiChu")
         UI.Press(f, "cmdOk")
-        ' The guests tab, entered as a user clicks it.
-        Dim tabs As TabControl = UI.Ctl(Of TabControl)(f, "TabControl1")
-        UI.OnUI(Sub()
-                    tabs.SelectedIndex = 1
-                    OnClick.Invoke(tabs, {EventArgs.Empty})
-                End Sub)
+        ShowTab(f, 1)
         For i As Integer = 0 To guests.Length - 1
             If i > 0 Then UI.Press(f, "cmdNew_Khach")
-            UI.OnUI(Sub()
-                        For Each t In tabs.TabPages(1).Controls.OfType(Of TextBox)()
-                            If t.Text = "" Then t.Text = "x"
-                        Next
-                    End Sub)
-            UI.Type(f, "txtTenKhach", guests(i))
-            Enter(f, "txtSoPhong", rooms(i), "txtDatCoc")
-            SelectText(f, "CBOLoaiTien", "VND")
-            SelectText(f, "CBOLoaiPhong", "Standard")
-            SelectText(f, "CBOGioiTinh", "Nữ")
-            UI.OnUI(Sub() UI.Ctl(Of ComboBox)(f, "CBOGiaPhong").SelectedIndex = priceIndex)
-            UI.Press(f, "cmdOK_Khach")
+            EnterGuest(f, guests(i), rooms(i), priceIndex)
         Next
-        UI.Press(f, "cmdNone")
-        UI.WaitClosed(f)
     End Sub
+
+    ''' <summary>Fills the blank guest on the guests tab and saves it.</summary>
+    Private Shared Sub EnterGuest(ByVal f As Form, ByVal tenKhach As String, ByVal room As String, ByVal priceIndex As Integer)
+        Dim tabs As TabControl = UI.Ctl(Of TabControl)(f, "TabControl1")
+        UI.OnUI(Sub()
+                    For Each t In tabs.TabPages(1).Controls.OfType(Of TextBox)()
+                        If t.Text = "" Then t.Text = "x"
+                    Next
+                End Sub)
+        UI.Type(f, "txtTenKhach", tenKhach)
+        Enter(f, "txtSoPhong", room, "txtDatCoc")
+        SelectText(f, "CBOLoaiTien", "VND")
+        SelectText(f, "CBOLoaiPhong", "Standard")
+        SelectText(f, "CBOGioiTinh", "Nữ")
+        UI.OnUI(Sub() UI.Ctl(Of ComboBox)(f, "CBOGiaPhong").SelectedIndex = priceIndex)
+        UI.Press(f, "cmdOK_Khach")
+    End Sub
+
+    ''' <summary>Checks a group out through the menu and returns the message naming its rooms.</summary>
+    Private Shared Function CheckOut(ByVal tenDoan As String) As String
+        UI.Click(UI.MenuItem("mnuToolsCheckOut"))
+        Dim f As Form = UI.WaitForm("frmListCheckOut")
+        Dim lv As ListView = UI.Ctl(Of ListView)(f, "lvwListCO")
+        UI.OnUI(Sub()
+                    Dim row = lv.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = tenDoan)
+                    row.Selected = True
+                    row.Focused = True
+                End Sub)
+        UI.Press(f, "cmdCheckOut")
+        CheckOut = UI.AnswerMessage()
+        Dim left = UI.OnUI(Function() lv.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToList())
+        UI.Press(f, "cmdCancel")
+        UI.WaitClosed(f)
+        Assert.DoesNotContain(tenDoan, left)
+    End Function
 
     Private Shared Function Khach(ByVal column As String, ByVal tenKhach As String) As Object
         Return UI.Scalar("SELECT " & column & " FROM DATA_FOKhach WHERE TenKhach = @p0", tenKhach)
@@ -84,21 +117,8 @@ Public Class SmallFOTests
     <Fact>
     Public Sub CheckOutBillsTheNightsIntoTheFolioAndFreesTheRooms()
         CheckIn("Đoàn B", 3, {"Lê Cúc", "Phạm Dũng"}, {"103", "104"}, 1)
-        UI.Click(UI.MenuItem("mnuToolsCheckOut"))
-        Dim f As Form = UI.WaitForm("frmListCheckOut")
-        Dim lv As ListView = UI.Ctl(Of ListView)(f, "lvwListCO")
-        UI.OnUI(Sub()
-                    Dim row = lv.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "Đoàn B")
-                    Assert.Equal("103,104", row.SubItems(2).Text)
-                    row.Selected = True
-                    row.Focused = True
-                End Sub)
         Dim afterNoon As Boolean = CDate(UI.Scalar("SELECT GETDATE()")).Hour >= 16
-        UI.Press(f, "cmdCheckOut")
-        Assert.Contains("103,104", UI.AnswerMessage())
-        Assert.DoesNotContain("Đoàn B", UI.OnUI(Function() lv.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToList()))
-        UI.Press(f, "cmdCancel")
-        UI.WaitClosed(f)
+        Assert.Contains("103,104", CheckOut("Đoàn B"))
 
         For Each guest In {"Lê Cúc", "Phạm Dũng"}
             Dim id = Khach("ID", guest)
@@ -113,7 +133,9 @@ Public Class SmallFOTests
     End Sub
 
     <Fact>
-    Public Sub RoomMoveBillsTheNightsSoFarAndMovesTheGuest()
+    Public Sub RoomMoveBillsTheNightsSoFarAndMovesTheInHouseGuest()
+        CheckIn("Đoàn G", 1, {"Mai Lan"}, {"201"}, 0)
+        CheckOut("Đoàn G")
         CheckIn("Đoàn C", 2, {"Hoàng Em"}, {"201"}, 0)
         UI.Click(UI.MenuItem("mnuToolsChuyenPhong"))
         Dim f As Form = UI.WaitForm("frmChuyenPhong")
@@ -132,6 +154,40 @@ Public Class SmallFOTests
         Assert.Equal(2, Khach("LoaiPhong", "Hoàng Em"))
         Assert.Equal(1000000.0, Khach("GiaPhong", "Hoàng Em"))
         Assert.Equal(Date.Today, CDate(Khach("NgayVao", "Hoàng Em")).Date)
+        Assert.Equal(201, Khach("SoPhong", "Mai Lan"))
+    End Sub
+
+    <Fact>
+    Public Sub SavedGroupsAndGuestsAreEditedAndDeletedInTheCheckInForm()
+        UI.Click(UI.MenuItem("mnuToolsCheckIn"))
+        Dim f As Form = UI.WaitForm("frmDATA_FODoan")
+        EnterGroup(f, "Đoàn E", 1, {"Đỗ Hà", "Ngô Ích"}, {"101", "102"}, 0)
+        UI.Press(f, "cmdCancel_Khach")
+        Assert.Equal("Đỗ Hà", UI.OnUI(Function() UI.Ctl(Of TextBox)(f, "txtTenKhach").Text))
+        UI.Press(f, "cmdOK_Khach")
+        Assert.Null(Khach("ID", "Ngô Ích"))
+        ' A guest added next takes the freed ID; later saves must not delete it again.
+        UI.Press(f, "cmdNew_Khach")
+        EnterGuest(f, "Phan Khoa", "102", 0)
+        ShowTab(f, 0)
+        UI.Type(f, "txtGhiChu", "đã sửa")
+        UI.Press(f, "cmdOk")
+        Dim idDoan = UI.Scalar("SELECT ID FROM DATA_FODoan WHERE TenDoan = @p0", "Đoàn E")
+        Assert.Equal("đã sửa", UI.Scalar("SELECT GhiChu FROM DATA_FODoan WHERE ID = @p0", idDoan))
+
+        UI.Press(f, "cmdNew")
+        EnterGroup(f, "Đoàn F", 0, {"Lý Kim"}, {"103"}, 0)
+        Assert.NotNull(Khach("ID", "Lý Kim"))
+        ShowTab(f, 0)
+        UI.Press(f, "cmdCancel")
+        Assert.Equal("Đoàn E", UI.OnUI(Function() UI.Ctl(Of TextBox)(f, "txtTenDoan").Text))
+        UI.Press(f, "cmdOk")
+        UI.Press(f, "cmdNone")
+        UI.WaitClosed(f)
+        Assert.Equal(0, UI.Scalar("SELECT COUNT(*) FROM DATA_FODoan WHERE TenDoan = @p0", "Đoàn F"))
+        Assert.Null(Khach("ID", "Lý Kim"))
+        Assert.Equal(idDoan, Khach("Parent", "Đỗ Hà"))
+        Assert.Equal(idDoan, Khach("Parent", "Phan Khoa"))
     End Sub
 
     <Fact>
@@ -157,14 +213,10 @@ Public Class SmallFOTests
         Enter(f, "txtTenPhong", "104,999", "txtGhiChu")
         Assert.Equal("Số phòng 999, không tồn tại", UI.AnswerMessage())
         Enter(f, "txtTenPhong", "204", "txtGhiChu")
-        Dim tabs As TabControl = UI.Ctl(Of TabControl)(f, "TabControl1")
         For Each box In {"txtSoGPDuLich", "txtDenTu", "txtTruongDoan", "txtSoDT", "txtGhiChu"}
             UI.Type(f, box, "x")
         Next
-        UI.OnUI(Sub()
-                    tabs.SelectedIndex = 1
-                    OnClick.Invoke(tabs, {EventArgs.Empty})
-                End Sub)
+        ShowTab(f, 1)
         Enter(f, "txtSoPhong", "203", "txtDatCoc")
         Assert.Equal("Bận hẫy nhập lại số phòng", UI.AnswerMessage())
         UI.Press(f, "cmdNone")

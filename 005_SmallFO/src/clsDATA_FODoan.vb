@@ -81,8 +81,8 @@ Public Class clsDATA_FODoan
     End Property
 
     ''' <summary>
-    ''' Its flag is outside SetDataChange and is not carried by Copy. No column for it appears in
-    ''' sqlInsert or sqlUpdate.
+    ''' Copy carries the value; its flag is outside SetDataChange. No column for it appears in
+    ''' sqlInsert or sqlUpdate, so a change to it alone makes no update.
     ''' </summary>
     Private m_SoPhong As String = ""
     Public mSoPhongChange As Boolean
@@ -352,6 +352,7 @@ Public Class clsDATA_FODoan
             .Status = m_Status
             .FlagType = m_FlagType
             .GhiChu = m_GhiChu
+            .SoPhong = m_SoPhong
             .m_ID_Change = m_ID_Change
             .m_Parent_Change = m_Parent_Change
             .m_TenDoan_Change = m_TenDoan_Change
@@ -436,7 +437,7 @@ Public Class clsDATA_FODoan
 
     Public Overrides Function sqlUpdate() As String
         ' If no flag is set the function returns Nothing, so the caller gets no statement.
-        If m_ID_Change = False AndAlso m_Parent_Change = False AndAlso m_TenDoan_Change = False AndAlso m_SoGPDuLich_Change = False AndAlso m_SoLUongKhach_Change = False AndAlso m_SoLuongPhong_Change = False AndAlso m_DenTu_Change = False AndAlso m_NgayVao_Change = False AndAlso m_NgayRa_Change = False AndAlso m_LoaiKhach_Change = False AndAlso m_TruongDoan_Change = False AndAlso m_SoDT_Change = False AndAlso m_NguoiDung_Change = False AndAlso m_CapDo_Change = False AndAlso m_TGTN_Change = False AndAlso m_Status_Change = False AndAlso m_FlagType_Change = False AndAlso m_GhiChu_Change = False AndAlso mSoPhongChange = False Then Exit Function
+        If m_ID_Change = False AndAlso m_Parent_Change = False AndAlso m_TenDoan_Change = False AndAlso m_SoGPDuLich_Change = False AndAlso m_SoLUongKhach_Change = False AndAlso m_SoLuongPhong_Change = False AndAlso m_DenTu_Change = False AndAlso m_NgayVao_Change = False AndAlso m_NgayRa_Change = False AndAlso m_LoaiKhach_Change = False AndAlso m_TruongDoan_Change = False AndAlso m_SoDT_Change = False AndAlso m_NguoiDung_Change = False AndAlso m_CapDo_Change = False AndAlso m_TGTN_Change = False AndAlso m_Status_Change = False AndAlso m_FlagType_Change = False AndAlso m_GhiChu_Change = False Then Exit Function
         sqlUpdate = "UPDATE " & TableDATA_FODoan.TableDATA_FODoan.szNameTable & " SET "
         ' Each flagged column adds "column = value," and the last comma is cut below.
         If m_ID_Change Then sqlUpdate = sqlUpdate & TableDATA_FODoan.TableDATA_FODoan.szID & " = " & m_ID & ","

@@ -72,11 +72,14 @@ Public Class frmChuyenPhong
             oKhachs = New clsDATA_FOKhachs
             szSQL = oKhachs.sqlSelects & " WHERE " & oKhachs.TableDATA_FOKhach.TableDATA_FOKhach.szSoPhong & "=" & iSoPhong.ToString()
             oKhachs = modDATA_FOKhach.LoadByQuery(m_SqlConnect, szSQL)
-            If oKhachs.Count > 0 Then
-                ' If several guests share the room number, only the first one found is moved.
-                oObjKhach = oKhachs.GetItem(1)
-                bFlag = True
-            End If
+            ' Guests who have left the room are loaded too; the in-house one (Status 1) is moved.
+            For Each oKhach As clsDATA_FOKhach In oKhachs
+                If oKhach.Status = 1 Then
+                    oObjKhach = oKhach
+                    bFlag = True
+                    Exit For
+                End If
+            Next
         End If
         Return bFlag
     End Function

@@ -87,6 +87,9 @@ Public Class frmDATA_FODoan
             ReadValueDoanCI()
             ' The collection passed includes groups marked deleted by cmdCancel.
             oControl.SaveDoans(m_CurrDoans)
+            ' SaveDoans hands back a new collection of copies, so the form goes on with its items.
+            m_CurrDoan = GetCurrDoan
+            If Not m_CurrDoan Is Nothing AndAlso m_CurrDoan.Childrents.Exists(IndexKhach) Then mCurrKhach = m_CurrDoan.Childrents.GetItem(IndexKhach)
             ' Save stays disabled until txt_TextChanged sees another edit.
             bSaveDoan = False
             cmdOk.Enabled = bSaveDoan
@@ -628,7 +631,9 @@ Public Class frmDATA_FODoan
             objPhonghieuchinh = Nothing
             ' Hands the whole group collection, guests included, to SaveDoans.
             oControl.SaveDoans(m_CurrDoans)
-            bSaveDoan = True
+            m_CurrDoan = GetCurrDoan
+            If Not m_CurrDoan Is Nothing AndAlso m_CurrDoan.Childrents.Exists(IndexKhach) Then mCurrKhach = m_CurrDoan.Childrents.GetItem(IndexKhach)
+            bSaveDoan = False
             cmdOK_Khach.Enabled = bSaveKhach
         Else
             MessageBox.Show("Bạn chưa nhập đủ các thông tin của khách hàng", "Thông báo", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -668,6 +673,16 @@ Public Class frmDATA_FODoan
     End Sub
 
     Private Sub cmdCancel_Khach_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel_Khach.Click
+        'xoa khach hien tai; lan luu sau se xoa khach nay
+        If Not m_CurrDoan Is Nothing AndAlso Not mCurrKhach Is Nothing Then
+            mCurrKhach.StyleSave = enumStyleSave.enStyleSave_Delete
+            IndexKhach = IndexKhach - 1
+            cmdCancel_Khach.Enabled = (IndexKhach <> 0)
+            If m_CurrDoan.Childrents.Exists(IndexKhach) Then
+                mCurrKhach = m_CurrDoan.Childrents.GetItem(IndexKhach)
+                WriteValueKhachCI()
+            End If
+        End If
     End Sub
 
     Private Sub TabControl1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.Click

@@ -145,6 +145,8 @@ Module modDATA_FODoan
                 'Delete or Insert or update each allocated object
                 objDATA_FOKhachs = oDATA_FODoan.Childrents
                 modDATA_FOKhach.Save(objDATA_FOKhachs, mSQLConnect)
+                ' The group keeps the saved guests; deleted ones leave it and are not sent again.
+                oDATA_FODoan.Childrents = objDATA_FOKhachs
                 objDATA_FOKhachs = Nothing
             End If
         End If

@@ -24,7 +24,7 @@ Public Class SqlEngine
     Public Sub New(ByVal dbFile As String)
         mConn = New SqliteConnection("Data Source=" & dbFile)
         mConn.Open()
-        Using cmd As New SqliteCommand("CREATE TABLE IF NOT EXISTS sys_procedures (name TEXT PRIMARY KEY, text TEXT)", mConn)
+        Using cmd As New SqliteCommand("PRAGMA foreign_keys = ON; CREATE TABLE IF NOT EXISTS sys_procedures (name TEXT PRIMARY KEY, text TEXT)", mConn)
             cmd.ExecuteNonQuery()
         End Using
     End Sub
