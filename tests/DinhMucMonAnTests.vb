@@ -77,6 +77,16 @@ Public Class DinhMucMonAnTests
         Assert.Equal("Invalid Quantity!", UI.AnswerMessage())
         Close(f)
         Assert.Equal(0, Lines("COM"))
+
+        ' A "-" line needs no quantity; its blank boxes are saved as 0.
+        UI.Scalar("INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, DonGia, NhomHang) VALUES (@p0, @p1, 0, 2)", "-", "Dòng trống")
+        f = OpenNorms("COM")
+        UI.Type(f, "txtMa", "-")
+        UI.Type(f, "txtSoLuong", "")
+        UI.Type(f, "txtThanhTien", "")
+        UI.Press(f, "cmdOk")
+        Close(f)
+        Assert.Equal(0.0, UI.Scalar("SELECT SoLuong FROM DMUC_CHDinhMucSanPham WHERE Parent = @p0 AND HangHoa = @p1", DishID("COM"), DishID("-")))
     End Sub
 
     <Fact>

@@ -454,12 +454,12 @@ ShowError:
     Friend Function TakeObject() As Boolean
         Try
             With mvarObjCurrent
-                ' Any non-numeric text throws here. The message is shown, the function returns
-                ' False, and cmdOk_Click stops.
-                .SoLuong = IIf(txtSoLuong.Text.Trim <> "", CDbl(txtSoLuong.Text.Trim), 0)
-                .DonGia = IIf(txtDonGia.Text.Trim <> "", CDbl(txtDonGia.Text.Trim), 0)
+                ' A blank box counts as 0. Any non-numeric text throws here. The message is shown,
+                ' the function returns False, and cmdOk_Click stops.
+                .SoLuong = If(txtSoLuong.Text.Trim <> "", CDbl(txtSoLuong.Text.Trim), 0)
+                .DonGia = If(txtDonGia.Text.Trim <> "", CDbl(txtDonGia.Text.Trim), 0)
                 ' The total is read back from its box and not recomputed from quantity and price.
-                .ThanhTien = IIf(txtThanhTien.Text.Trim <> "", CDbl(txtThanhTien.Text.Trim), 0)
+                .ThanhTien = If(txtThanhTien.Text.Trim <> "", CDbl(txtThanhTien.Text.Trim), 0)
                 .GhiChu = txtGhiChu.Text
             End With
             Return True
