@@ -33,7 +33,14 @@ Public Class KhachHang1Tests
         Assert.False(UI.OnUI(Function() UI.Ctl(Of Button)(f, "cmdOk").Enabled))
         UI.Type(f, "txtMa", "KH-A02")
         UI.Type(f, "txtTen", "Công ty Bình")
+        UI.Type(f, "txtStore3", "")
         UI.Press(f, "cmdOk")
+        ' A date that can't be read is reported, and that customer is not saved.
+        UI.Type(f, "txtMa", "KH-A03")
+        UI.Type(f, "txtTen", "Công ty Cúc")
+        UI.Type(f, "txtTGTN", "abc")
+        UI.Press(f, "cmdOk")
+        UI.AnswerMessage()
         UI.Press(f, "cmdNone")
         UI.WaitClosed(f)
         Assert.Equal(2, Count("KH-A%"))
@@ -42,6 +49,7 @@ Public Class KhachHang1Tests
         Assert.Equal(12, UI.Scalar("SELECT Store3 FROM DMUC_CHKhachHang WHERE Ma = @p0", "KH-A01"))
         Assert.Equal(2, UI.Scalar("SELECT FlagType FROM DMUC_CHKhachHang WHERE Ma = @p0", "KH-A01"))
         Assert.Equal("Công ty Bình", UI.Scalar("SELECT Ten FROM DMUC_CHKhachHang WHERE Ma = @p0", "KH-A02"))
+        Assert.Equal(0, UI.Scalar("SELECT Store3 FROM DMUC_CHKhachHang WHERE Ma = @p0", "KH-A02"))
     End Sub
 
     <Fact>
@@ -73,6 +81,16 @@ Public Class KhachHang1Tests
         Assert.Equal("Tên mới", UI.Scalar("SELECT Ten FROM DMUC_CHKhachHang WHERE Ma = @p0", "KH-E01"))
         Assert.Equal(1, Count("KH-E01"))
         Assert.Equal("Tên mới", UI.OnUI(Function() lv.Items(0).SubItems(1).Text))
+
+        ' OK with a date that can't be read: the error is shown and nothing is saved.
+        UI.Click(lv.ContextMenuStrip.Items("mnuContextShow"))
+        Dim f3 As Form = UI.WaitForm("frmKhachHang1")
+        UI.Type(f3, "txtTen", "Sai ngày")
+        UI.Type(f3, "txtTGTN", "abc")
+        UI.Press(f3, "cmdOk")
+        UI.AnswerMessage()
+        UI.WaitClosed(f3)
+        Assert.Equal("Tên mới", UI.Scalar("SELECT Ten FROM DMUC_CHKhachHang WHERE Ma = @p0", "KH-E01"))
     End Sub
 
     <Fact>
@@ -92,6 +110,15 @@ Public Class KhachHang1Tests
             byMa.Ma = "KH-L02"
             Assert.True(byMa.LoadByMa())
             Assert.Equal("Long", byMa.Ten)
+            ' A customer without a date loads too, by ID and by code.
+            Dim noDate = NewCustomer(c, "KH-N01", "Lâm")
+            UI.Scalar("UPDATE DMUC_CHKhachHang SET TGTN = NULL WHERE ID = @p0", noDate.ID)
+            one.ID = noDate.ID
+            Assert.True(one.Load())
+            Assert.Equal(Nothing, one.TGTN)
+            byMa.Ma = "KH-N01"
+            Assert.True(byMa.LoadByMa())
+            Assert.Equal("Lâm", byMa.Ten)
 
             Dim col As New BLColKhachHang1("DMUC_CHKhachHang")
             col.DBWork = c
@@ -103,6 +130,11 @@ Public Class KhachHang1Tests
             Dim cbo As New ComboBox
             col.ShowToComboBox(cbo)
             Assert.Equal({"Lan", "Long"}, cbo.Items.Cast(Of Object).Select(Function(o) o.ToString).OrderBy(Function(s) s))
+            ' Remove takes out the object given, whatever key the load gave it.
+            Dim first As BLKhachHang1 = col.Cast(Of BLKhachHang1).First()
+            col.Remove(first)
+            Assert.Equal(1, col.Count)
+            Assert.DoesNotContain(first, col.Cast(Of BLKhachHang1))
             col.RemoveAll()
             Assert.True(col.LoadByMa("KH-L01"))
             Assert.Equal(1, col.Count)

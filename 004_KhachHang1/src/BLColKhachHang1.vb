@@ -72,11 +72,9 @@ Public Class BLColKhachHang1
     '-------------------------------------------------------------------------------------
     Public Sub Add(ByRef mObj As BLKhachHang1)
         Try
-            ' The key is the current count, so keys run 0, 1, 2 only while nothing has been
-            ' removed. Example: with keys 0 to 2, removing key 0 leaves Count at 2, and the next
-            ' add is rejected as a duplicate key. The error is shown as a message and the object
-            ' is not added.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one above the highest key, so keys run 0, 1, 2 in insertion order and a
+            ' removal frees no key for a later add: with keys 1 and 2 left, the next add gets 3.
+            mCol.Add(If(mCol.Count = 0, 0, mCol.GetKey(mCol.Count - 1) + 1), mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -189,7 +187,7 @@ Public Class BLColKhachHang1
                 ' CapDo
                 mObj.CapDo = IIf(Not IsDBNull(DataRow(22)), DataRow(22), 0)
                 ' TGTN
-                mObj.TGTN = IIf(Not IsDBNull(DataRow(23)), DataRow(23), 0)
+                mObj.TGTN = IIf(Not IsDBNull(DataRow(23)), DataRow(23), Nothing)
                 ' Each row triggers three more loads, for address, category and user. For example,
                 ' 100 customers mean 300 child loads after the main query. Each child gets this
                 ' collection's connection and IO method before its Load is called.
@@ -293,7 +291,7 @@ Public Class BLColKhachHang1
                 ' CapDo
                 mObj.CapDo = IIf(Not IsDBNull(DataRow(22)), DataRow(22), 0)
                 ' TGTN
-                mObj.TGTN = IIf(Not IsDBNull(DataRow(23)), DataRow(23), 0)
+                mObj.TGTN = IIf(Not IsDBNull(DataRow(23)), DataRow(23), Nothing)
                 mObj.DiaChi.ACCWork = ACCWork
                 mObj.DiaChi.DataIOMethod = DataIOMethod
                 If Not TableNameDiaChi Is Nothing Then mObj.DiaChi.TableName = TableNameDiaChi
@@ -393,7 +391,7 @@ Public Class BLColKhachHang1
                 ' CapDo
                 mObj.CapDo = IIf(Not IsDBNull(DataRow(22)), DataRow(22), 0)
                 ' TGTN
-                mObj.TGTN = IIf(Not IsDBNull(DataRow(23)), DataRow(23), 0)
+                mObj.TGTN = IIf(Not IsDBNull(DataRow(23)), DataRow(23), Nothing)
                 mObj.DiaChi.DBWork = DBWork
                 mObj.DiaChi.DataIOMethod = DataIOMethod
                 If Not TableNameDiaChi Is Nothing Then mObj.DiaChi.TableName = TableNameDiaChi
@@ -494,7 +492,7 @@ Public Class BLColKhachHang1
                 ' CapDo
                 mObj.CapDo = IIf(Not IsDBNull(DataRow(22)), DataRow(22), 0)
                 ' TGTN
-                mObj.TGTN = IIf(Not IsDBNull(DataRow(23)), DataRow(23), 0)
+                mObj.TGTN = IIf(Not IsDBNull(DataRow(23)), DataRow(23), Nothing)
                 mObj.DiaChi.ACCWork = ACCWork
                 mObj.DiaChi.DataIOMethod = DataIOMethod
                 If Not TableNameDiaChi Is Nothing Then mObj.DiaChi.TableName = TableNameDiaChi
@@ -594,7 +592,7 @@ Public Class BLColKhachHang1
                 ' CapDo
                 mObj.CapDo = IIf(Not IsDBNull(DataRow(22)), DataRow(22), 0)
                 ' TGTN
-                mObj.TGTN = IIf(Not IsDBNull(DataRow(23)), DataRow(23), 0)
+                mObj.TGTN = IIf(Not IsDBNull(DataRow(23)), DataRow(23), Nothing)
                 mObj.DiaChi.DBWork = DBWork
                 mObj.DiaChi.DataIOMethod = DataIOMethod
                 If Not TableNameDiaChi Is Nothing Then mObj.DiaChi.TableName = TableNameDiaChi
@@ -694,7 +692,7 @@ Public Class BLColKhachHang1
                 ' CapDo
                 mObj.CapDo = IIf(Not IsDBNull(DataRow(22)), DataRow(22), 0)
                 ' TGTN
-                mObj.TGTN = IIf(Not IsDBNull(DataRow(23)), DataRow(23), 0)
+                mObj.TGTN = IIf(Not IsDBNull(DataRow(23)), DataRow(23), Nothing)
                 mObj.DiaChi.ACCWork = ACCWork
                 mObj.DiaChi.DataIOMethod = DataIOMethod
                 If Not TableNameDiaChi Is Nothing Then mObj.DiaChi.TableName = TableNameDiaChi
@@ -804,9 +802,9 @@ Public Class BLColKhachHang1
 
     '-------------------------------------------------------------------------------------
     Public Sub Remove(ByRef mObj As BLKhachHang1)
-        ' This removes the entry whose key equals mObj.ID, so it finds only objects stored under
-        ' their ID. SortedList.Remove does nothing when the key is absent.
-        mCol.Remove(mObj.ID)
+        ' This removes the entry that holds mObj, whatever its key. Nothing happens when mObj is
+        ' not in the collection.
+        If mCol.IndexOfValue(mObj) >= 0 Then mCol.RemoveAt(mCol.IndexOfValue(mObj))
     End Sub
 
     '-------------------------------------------------------------------------------------
@@ -905,7 +903,7 @@ Public Class BLColKhachHang1
             mObj.ShowToListView(Lv)
             mObj = Nothing
         Next mObj
-
+        ShowToListView = True
     End Function
 
     '-------------------------------------------------------------------------------------
@@ -951,7 +949,8 @@ Public Class BLColKhachHang1
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Dim mObj As BLKhachHang1
         Try
-            For Each mObj In Me
+            ' A copy of the values is walked, because Remove changes the collection.
+            For Each mObj In New ArrayList(mCol.Values)
                 mObj.Delete(IsAccess)
                 Remove(mObj)
             Next mObj

@@ -41,6 +41,7 @@ Public Class BLKhachHang1
 #Region " SQL Server encapsulated "
     Public Overrides Function Load() As Boolean
         Dim cmdTmp As New SqlClient.SqlCommand
+        Dim drTmp As SqlClient.SqlDataReader = Nothing
         Try
 
             ' Design the Stored Procedure.
@@ -59,7 +60,7 @@ Public Class BLKhachHang1
             cmdTmp.CommandType = CommandType.StoredProcedure
 
             ' Create a data reader.
-            Dim drTmp As SqlClient.SqlDataReader = cmdTmp.ExecuteReader
+            drTmp = cmdTmp.ExecuteReader
 
             ' Check if the SP return data or not.
             If drTmp.Read() Then
@@ -89,7 +90,7 @@ Public Class BLKhachHang1
                 mvarFlagType.ID = IIf(drTmp.IsDBNull(20), 0, drTmp.GetValue(20))
                 mvarNguoiDung.ID = IIf(drTmp.IsDBNull(21), 0, drTmp.GetValue(21))
                 mvarCapDo = IIf(drTmp.IsDBNull(22), 0, drTmp.GetValue(22))
-                mvarTGTN = IIf(drTmp.IsDBNull(23), 0, drTmp.GetValue(23))
+                mvarTGTN = IIf(drTmp.IsDBNull(23), Nothing, drTmp.GetValue(23))
 
             End If
 
@@ -116,6 +117,8 @@ Public Class BLKhachHang1
             ' Return true
             Return True
         Catch ex As Exception
+            ' The reader is closed here too, so it does not stay open on the shared connection.
+            If Not drTmp Is Nothing Then drTmp.Close()
             ' Return fail
             Load = False
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -130,6 +133,7 @@ Public Class BLKhachHang1
     ''' </summary>
     Public Overrides Function Load(ByRef IsAccess As Boolean) As Boolean
         Dim cmdTmp As New OleDb.OleDbCommand
+        Dim drTmp As OleDb.OleDbDataReader = Nothing
         Try
 
             ' Design the Stored Procedure.
@@ -148,7 +152,7 @@ Public Class BLKhachHang1
             cmdTmp.CommandType = CommandType.StoredProcedure
 
             ' Create a data reader.
-            Dim drTmp As OleDb.OleDbDataReader = cmdTmp.ExecuteReader
+            drTmp = cmdTmp.ExecuteReader
 
             ' Check if the SP return data or not.
             If drTmp.Read() Then
@@ -175,7 +179,7 @@ Public Class BLKhachHang1
                 mvarFlagType.ID = IIf(drTmp.IsDBNull(20), 0, drTmp.GetValue(20))
                 mvarNguoiDung.ID = IIf(drTmp.IsDBNull(21), 0, drTmp.GetValue(21))
                 mvarCapDo = IIf(drTmp.IsDBNull(22), 0, drTmp.GetValue(22))
-                mvarTGTN = IIf(drTmp.IsDBNull(23), 0, drTmp.GetValue(23))
+                mvarTGTN = IIf(drTmp.IsDBNull(23), Nothing, drTmp.GetValue(23))
 
             End If
 
@@ -202,6 +206,7 @@ Public Class BLKhachHang1
             ' Return true
             Return True
         Catch ex As Exception
+            If Not drTmp Is Nothing Then drTmp.Close()
             ' Return fail
             Load = False
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -218,6 +223,7 @@ Public Class BLKhachHang1
     ''' </summary>
     Public Function LoadByMa() As Boolean
         Dim cmdTmp As New SqlClient.SqlCommand
+        Dim drTmp As SqlClient.SqlDataReader = Nothing
         Try
 
             ' Design the Stored Procedure.
@@ -236,7 +242,7 @@ Public Class BLKhachHang1
             cmdTmp.CommandType = CommandType.StoredProcedure
 
             ' Create a data reader.
-            Dim drTmp As SqlClient.SqlDataReader = cmdTmp.ExecuteReader
+            drTmp = cmdTmp.ExecuteReader
 
             ' Check if the SP return data or not.
             If drTmp.Read() Then
@@ -263,7 +269,7 @@ Public Class BLKhachHang1
                 mvarFlagType.ID = IIf(drTmp.IsDBNull(20), 0, drTmp.GetValue(20))
                 mvarNguoiDung.ID = IIf(drTmp.IsDBNull(21), 0, drTmp.GetValue(21))
                 mvarCapDo = IIf(drTmp.IsDBNull(22), 0, drTmp.GetValue(22))
-                mvarTGTN = IIf(drTmp.IsDBNull(23), 0, drTmp.GetValue(23))
+                mvarTGTN = IIf(drTmp.IsDBNull(23), Nothing, drTmp.GetValue(23))
 
             End If
 
@@ -285,6 +291,7 @@ Public Class BLKhachHang1
             ' Return true
             Return True
         Catch ex As Exception
+            If Not drTmp Is Nothing Then drTmp.Close()
             ' Return fail
             Return False
         End Try
@@ -296,6 +303,7 @@ Public Class BLKhachHang1
     ''' </summary>
     Public Function LoadByMa(ByRef IsAccess As Boolean) As Boolean
         Dim cmdTmp As New OleDb.OleDbCommand
+        Dim drTmp As OleDb.OleDbDataReader = Nothing
         Try
 
             ' Design the Stored Procedure.
@@ -314,7 +322,7 @@ Public Class BLKhachHang1
             cmdTmp.CommandType = CommandType.StoredProcedure
 
             ' Create a data reader.
-            Dim drTmp As OleDb.OleDbDataReader = cmdTmp.ExecuteReader
+            drTmp = cmdTmp.ExecuteReader
 
             ' Check if the SP return data or not.
             If drTmp.Read() Then
@@ -341,7 +349,7 @@ Public Class BLKhachHang1
                 mvarFlagType.ID = IIf(drTmp.IsDBNull(20), 0, drTmp.GetValue(20))
                 mvarNguoiDung.ID = IIf(drTmp.IsDBNull(21), 0, drTmp.GetValue(21))
                 mvarCapDo = IIf(drTmp.IsDBNull(22), 0, drTmp.GetValue(22))
-                mvarTGTN = IIf(drTmp.IsDBNull(23), 0, drTmp.GetValue(23))
+                mvarTGTN = IIf(drTmp.IsDBNull(23), Nothing, drTmp.GetValue(23))
 
             End If
 
@@ -360,6 +368,7 @@ Public Class BLKhachHang1
             ' Return true
             Return True
         Catch ex As Exception
+            If Not drTmp Is Nothing Then drTmp.Close()
             ' Return fail
             Return False
         End Try
@@ -884,8 +893,8 @@ Public Class BLKhachHang1
                 .ShowDialog()
 
                 ' ShowDialog blocks until the dialog closes, so the result checked here is final.
-                If .DialogResult = DialogResult.OK Then
-                    TakeObject()
+                ' A field that TakeObject can't convert gives False, so the caller saves nothing.
+                If .DialogResult = DialogResult.OK AndAlso TakeObject() Then
                     Show = True
                 Else
                     Show = False
@@ -1257,10 +1266,9 @@ Public Class BLKhachHang1
             txtStore1.Text = mvarStore1
             txtStore2.Text = mvarStore2
             txtStore3.Text = IIf(mvarStore3 <> 0, mvarStore3.ToString("###,###"), 0)
-            ' Store4 is a Double, but this format has no decimals, so it is rounded for display:
-            ' 1234.6 is shown as "1,235". Reading it back in TakeObject then stores the rounded
-            ' value.
-            txtStore4.Text = IIf(mvarStore4 <> 0, mvarStore4.ToString("###,###"), 0)
+            ' Store4 is a Double, so its decimals are shown too: 1234.6 is shown as "1,234.6" and
+            ' read back unchanged in TakeObject.
+            txtStore4.Text = IIf(mvarStore4 <> 0, mvarStore4.ToString("###,###.##########"), 0)
             ' FindStringExact returns -1 when no entry matches, which clears the selection instead
             ' of throwing.
             cboFlagType.SelectedIndex = cboFlagType.FindStringExact(mvarFlagType.Ten)
@@ -1295,7 +1303,7 @@ Public Class BLKhachHang1
             ' A blank box is stored as 0. Text with thousands separators, as written by
             ' ShowObject, must convert to Integer under the current culture, or the Catch is
             ' reached.
-            mvarGeoCode = IIf(txtGeoCode.Text.Trim <> "", CType(txtGeoCode.Text.Trim, Integer), 0)
+            mvarGeoCode = If(txtGeoCode.Text.Trim <> "", CType(txtGeoCode.Text.Trim, Integer), 0)
             mvarMa = txtMa.Text.Trim
             mvarTen = txtTen.Text.Trim
             mvarDiaChiText = txtDiaChiText.Text.Trim
@@ -1311,9 +1319,9 @@ Public Class BLKhachHang1
             mvarGhiChu = txtGhiChu.Text.Trim
             mvarStore1 = txtStore1.Text.Trim
             mvarStore2 = txtStore2.Text.Trim
-            mvarStore3 = IIf(txtStore3.Text.Trim <> "", CType(txtStore3.Text.Trim, Integer), 0)
-            mvarStore4 = IIf(txtStore4.Text.Trim <> "", CType(txtStore4.Text.Trim, Double), 0)
-            mvarCapDo = IIf(txtCapDo.Text.Trim <> "", CType(txtCapDo.Text.Trim, Integer), 0)
+            mvarStore3 = If(txtStore3.Text.Trim <> "", CType(txtStore3.Text.Trim, Integer), 0)
+            mvarStore4 = If(txtStore4.Text.Trim <> "", CType(txtStore4.Text.Trim, Double), 0)
+            mvarCapDo = If(txtCapDo.Text.Trim <> "", CType(txtCapDo.Text.Trim, Integer), 0)
             ' There is no blank check for the date: empty or malformed text throws, and the Catch
             ' reports it.
             mvarTGTN = CType(txtTGTN.Text.Trim, Date)

@@ -45,8 +45,9 @@ Partial Friend Class frmKhachHang1
 
         If mvarInputData Then
             ' The collection's settings are copied after TakeObject and before Save, so the save
-            ' uses the collection's DBWork and TableName.
-            mvarObjCurrent.TakeObject()
+            ' uses the collection's DBWork and TableName. A field TakeObject can't convert stops
+            ' here, and nothing is saved.
+            If Not mvarObjCurrent.TakeObject() Then Exit Sub
 
             mvarObjCurrent.DBWork = mvarCol.DBWork
             mvarObjCurrent.DataIOMethod = mvarCol.DataIOMethod
@@ -172,6 +173,7 @@ Partial Friend Class frmKhachHang1
     Friend Function PrepareControls() As Boolean
         Try
             mvarColFlagType.ShowToComboBox(cboFlagType)
+            Return True
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, mObject.Title, _
                                     MessageBoxButtons.OK, MessageBoxIcon.Error)

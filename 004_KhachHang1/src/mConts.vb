@@ -8,7 +8,7 @@ Module mConts
     Public Const TABLE_NhomHang As String = "DMUC_CHNhomHang"
     Public Const TABLE_LyDo As String = "DMUC_KHLyDo"
 	Public Const ADD_NEW_ITEM As String = "ZENLETEC_ADDNEW"
-	Public Const FORMAT_DATE As String = "mm/dd/yyyy"
+	Public Const FORMAT_DATE As String = "MM/dd/yyyy"
 	Public Const FORMAT_DATE_TIME As String = "ddMMMyyyy hh:mm"
 	''' <summary>
 	''' With only # placeholders, zero formats as an empty string; 1234567 shows as 1,234,567.

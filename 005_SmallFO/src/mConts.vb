@@ -63,7 +63,7 @@ Module mConts
     Public Const BNH_ROOT_TREEVIEW As String = "BNHROOTTREE"
     Public Const ADD_NEW_ITEM As String = "BNH_ADDNEW"
     '-----------define using in data grid view, combobox----
-    Public Const FORMAT_DATE As String = "mm/dd/yyyy"
+    Public Const FORMAT_DATE As String = "MM/dd/yyyy"
     Public Const FORMAT_DATE_TIME As String = "ddMMMyyyy hh:mm"
     ''' <summary>
     ''' This .NET custom format always shows two decimals with group separators. Zero renders as .00
