@@ -133,12 +133,12 @@ Friend Class clsControl
         Dim Rs As SqlDataReader
 		sSql = "Select Getdate()"
 		Rs = ExcuteQuery(sSql, m_SqlConnect)
-        If Rs.Read Then
+        If Not Rs Is Nothing AndAlso Rs.Read Then
             dT = CDate(Rs.GetValue(0))
         Else
             dT = #1/1/1900#
         End If
-        If Not Rs.IsClosed Then Rs.Close()
+        If Not Rs Is Nothing AndAlso Not Rs.IsClosed Then Rs.Close()
         Rs = Nothing
         GetServerTime = dT.ToLongTimeString
     End Function

@@ -9,6 +9,8 @@ Public Class clsDATA_FODoan
     Inherits PublicDefine.CObjectEx
 #Region " Private variables declare "
     Private m_ID As Integer
+    ' The stored row's ID, taken at each SetDataChange, so an update still finds that row.
+    Private m_ID_Old As Integer
     ''' <summary>
     ''' These flags are public so Copy can carry them over unchanged. SetDataChange sets or clears
     ''' them all at once.
@@ -354,6 +356,7 @@ Public Class clsDATA_FODoan
             .GhiChu = m_GhiChu
             .SoPhong = m_SoPhong
             .m_ID_Change = m_ID_Change
+            .m_ID_Old = m_ID_Old
             .m_Parent_Change = m_Parent_Change
             .m_TenDoan_Change = m_TenDoan_Change
             .m_SoGPDuLich_Change = m_SoGPDuLich_Change
@@ -398,6 +401,7 @@ Public Class clsDATA_FODoan
         SetDataChange(False)
     End Sub
     Public Overrides Sub SetDataChange(ByVal Value As Boolean)
+        m_ID_Old = m_ID
         m_ID_Change = Value
         m_Parent_Change = Value
         m_TenDoan_Change = Value
@@ -462,8 +466,8 @@ Public Class clsDATA_FODoan
         ' The text always starts with "UPDATE", so its length is above zero and one character can
         ' be cut. For example "SET a = 1,b = 2," becomes "SET a = 1,b = 2".
         If Len(sqlUpdate) > 0 Then sqlUpdate = Left(sqlUpdate, Len(sqlUpdate) - 1)
-        ' The row is matched on the current m_ID, after any change to it above.
-        sqlUpdate = sqlUpdate & " WHERE " & TableDATA_FODoan.TableDATA_FODoan.szID & " = " & m_ID
+        ' The row is matched on the ID it was stored under, even when m_ID was changed.
+        sqlUpdate = sqlUpdate & " WHERE " & TableDATA_FODoan.TableDATA_FODoan.szID & " = " & IIf(m_ID_Change, m_ID_Old, m_ID)
     End Function
     Public Function sqlSelect() As String
         ' Same column order as sqlInsert. There is no WHERE, so every row of the table is read.

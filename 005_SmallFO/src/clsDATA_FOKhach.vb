@@ -8,6 +8,8 @@ Imports PublicDefine
 Public Class clsDATA_FOKhach
     Inherits CObjectEx
     Private m_ID As Integer
+    ' The stored row's ID, taken at each SetDataChange, so an update still finds that row.
+    Private m_ID_Old As Integer
     ''' <summary>
     ''' The flags are public so that Copy and callers can read or set them directly without going
     ''' through the property setters.
@@ -562,6 +564,7 @@ Public Class clsDATA_FOKhach
             ' those flags with the source's real ones. Moving them before the values would leave
             ' extra columns marked as changed.
             .m_ID_Change = m_ID_Change
+            .m_ID_Old = m_ID_Old
             .m_Parent_Change = m_Parent_Change
             .m_TenKhach_Change = m_TenKhach_Change
             .m_NgaySinh_Change = m_NgaySinh_Change
@@ -639,6 +642,7 @@ Public Class clsDATA_FOKhach
     Public Overrides Sub SetDataChange(ByVal Value As Boolean)
         ' This sets or clears every flag at once. When adding a field, add its flag here, in Copy,
         ' in the condition and SET list of sqlUpdate, and in sqlInsert and sqlSelect.
+        m_ID_Old = m_ID
         m_ID_Change = Value
         m_Parent_Change = Value
         m_TenKhach_Change = Value
@@ -765,8 +769,8 @@ Public Class clsDATA_FOKhach
                 ' never empty here, so the length check always passes. If a flag is set, at least
                 ' one item has been appended.
                 If Len(sql) > 0 Then sql = Left(sql, Len(sql) - 1)
-                ' The row is matched by m_ID as it stands when the statement is built.
-                sql = sql & " WHERE " & .TableDATA_FOKhach.szID & " = " & m_ID
+                ' The row is matched by the ID it was stored under, even when m_ID was changed.
+                sql = sql & " WHERE " & .TableDATA_FOKhach.szID & " = " & IIf(m_ID_Change, m_ID_Old, m_ID)
             End With
         End If
         ' This holds either the finished UPDATE statement or Nothing, as described at the

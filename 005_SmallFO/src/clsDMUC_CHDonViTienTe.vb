@@ -11,6 +11,8 @@ Public Class clsDMUC_CHDonViTienTe
     Inherits CObjectEx
 
     Private m_ID As Integer
+    ' The stored row's ID, taken at each SetDataChange, so an update still finds that row.
+    Private m_ID_Old As Integer
     Public m_ID_Change As Boolean
     Private m_Ten As String
     Public m_Ten_Change As Boolean
@@ -59,8 +61,9 @@ Public Class clsDMUC_CHDonViTienTe
             ' Flags are copied after the values because the ID and Ten setters may already have
             ' set the new object's flags.
             .m_ID_Change = m_ID_Change
+            .m_ID_Old = m_ID_Old
             .m_Ten_Change = m_Ten_Change
-            .StyleSave = m_styleSave
+            .m_styleSave = m_styleSave
             .Key = m_Key
         End With
         Return aObject
@@ -83,6 +86,7 @@ Public Class clsDMUC_CHDonViTienTe
         SetDataChange(True)
     End Sub
     Public Overrides Sub SetDataChange(ByVal Value As Boolean)
+        m_ID_Old = m_ID
         m_ID_Change = Value
         m_Ten_Change = Value
     End Sub
@@ -121,8 +125,8 @@ Public Class clsDMUC_CHDonViTienTe
                 If m_Ten_Change Then sUpdate = sUpdate & .TableDMUC_CHDonViTienTe.szTen & " = " & cvtSQL_String(m_Ten) & ","
                 ' Drops the trailing comma left by the last SET item.
                 If Len(sUpdate) > 0 Then sUpdate = Left(sUpdate, Len(sUpdate) - 1)
-                ' The row is located by the current ID value.
-                sResult = sUpdate & " WHERE " & .TableDMUC_CHDonViTienTe.szID & " = " & CStr(m_ID)
+                ' The row is located by the ID it was stored under.
+                sResult = sUpdate & " WHERE " & .TableDMUC_CHDonViTienTe.szID & " = " & CStr(IIf(m_ID_Change, m_ID_Old, m_ID))
             End With
         End If
         Return (sResult)

@@ -87,7 +87,7 @@ Public Class clsDMUC_CHGiaPhong
             .m_LoaiPhong_Change = m_LoaiPhong_Change
             .m_GiaVND_Change = m_GiaVND_Change
             .m_GiaUSD_Change = m_GiaUSD_Change
-            .StyleSave = m_styleSave
+            .m_styleSave = m_styleSave
             .Key = m_Key
         End With
         Copy = zSU

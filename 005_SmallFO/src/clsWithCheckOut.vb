@@ -57,9 +57,10 @@ Public Class clsWithCheckOut
                 oItem.SubItems.Add(.TenDoan)
                 oItem.SubItems.Add(.GetListPhong)
                 oItem.SubItems.Add(.NgayVao.ToShortDateString)
-                NgayGio = Split(.NgayVao, " ")
-                ' The time column is added only when the arrival date is not 1/1/1900.
-                If CDate(NgayGio.GetValue(0)) <> #1/1/1900# Then oItem.SubItems.Add(CStr(NgayGio.GetValue(1)))
+                ' ToString keeps the time even at midnight, where CStr drops it.
+                NgayGio = Split(.NgayVao.ToString, " ")
+                ' The time column is left blank when the arrival date is 1/1/1900.
+                oItem.SubItems.Add(If(CDate(NgayGio.GetValue(0)) <> #1/1/1900#, CStr(NgayGio.GetValue(1)), ""))
                 oItem.SubItems.Add(.NgayRa.ToShortDateString)
             End With
             oItem.Tag = oObjDoan
@@ -99,6 +100,8 @@ Public Class clsWithCheckOut
         Dim iSoNgay As Integer
         Dim dGioCheckOut As Date
         oDataFolios = New clsDATA_FOFolios
+        ' Each check-out reports only its own rooms.
+        mColPhong = Nothing
         For Each oObjKhach In oDoan.Childrents
             ' Times are dropped so nights count calendar days: arrival 10th 15:00, checkout 12th
             ' 09:00 gives 2.

@@ -66,6 +66,8 @@ Public Class frmChuyenPhong
         Dim szSoPhong As String
         Dim szSQL As String
         Dim iSoPhong As Integer
+        ' A guest found for an earlier room is let go, so OK moves no one if this room has none.
+        oObjKhach = Nothing
         szSoPhong = Me.txtPhongCu.Text.Trim
         ' Only an integer reaches the query, so "005" is looked up as 5.
         If szSoPhong.Length > 0 AndAlso Integer.TryParse(szSoPhong, iSoPhong) Then

@@ -75,7 +75,7 @@ Public Class frmDATA_FODoan
     Private mDeclare As New DeclareTableList
 
     Dim flagInitControl As Boolean, flagInitControlKhach As Boolean
-    Dim flagChangeDoan As Boolean
+    Dim flagChangeDoan As Boolean = True
 
     Dim sFormatNumber As PublicDefine.FormatNumber
     Dim sListPhong As String
@@ -84,7 +84,7 @@ Public Class frmDATA_FODoan
     Dim bSaveDoan As Boolean, bSaveKhach As Boolean
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click
         If CheckValidate() Then
-            ReadValueDoanCI()
+            If Not ReadValueDoanCI() Then Exit Sub
             ' The collection passed includes groups marked deleted by cmdCancel.
             oControl.SaveDoans(m_CurrDoans)
             ' SaveDoans hands back a new collection of copies, so the form goes on with its items.
@@ -124,7 +124,7 @@ Public Class frmDATA_FODoan
             ResetControls = False
         End Try
     End Function
-    Private Sub ReadValueDoanCI()
+    Private Function ReadValueDoanCI() As Boolean
         Dim c As BLData60.BLIndex
         Try
             With m_CurrDoan
@@ -132,7 +132,7 @@ Public Class frmDATA_FODoan
                 .SoGPDuLich = txtSoGPDuLich.Text.Trim
                 ' Callers run CheckValidate first, so the text is not blank on those paths. IIf
                 ' evaluates both branches, so a non-numeric entry makes CInt throw. The Catch
-                ' below then reports it, and the fields after this line keep their old values.
+                ' below then reports it and returns False, so the caller saves nothing.
                 .SoLUongKhach = IIf(txtSoLUongKhach.Text.Trim <> "", CInt(txtSoLUongKhach.Text.Trim), 0)
                 .SoLuongPhong = IIf(txtSoLuongPhong.Text.Trim <> "", CInt(txtSoLuongPhong.Text.Trim), 0)
                 .DenTu = txtDenTu.Text.Trim
@@ -153,11 +153,12 @@ Public Class frmDATA_FODoan
                 End If
                 sListPhong = txtTenPhong.Text.Trim
             End With
+            Return True
         Catch ErrEx As System.Exception
             MessageBox.Show(ErrEx.Message.ToString, "Thông báo", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
-    End Sub
+    End Function
     Private Sub WriteValueDoanCI()
         If Not m_CurrDoan Is Nothing Then
             Dim arrArray() As String
@@ -170,7 +171,7 @@ Public Class frmDATA_FODoan
             arrArray = Split(obj.NgayVao, " ")
             If Convert.ToDateTime(arrArray.GetValue(0)) <> #1/1/1900# Then
                 DPKNgayVao.Value = Convert.ToDateTime(arrArray.GetValue(0))
-                txtThoigian.Text = Convert.ToString(arrArray.GetValue(1)) & " " & Convert.ToString(arrArray.GetValue(2))
+                txtThoigian.Text = obj.NgayVao.ToLongTimeString
             End If
             If obj.NgayRa <> #1/1/1900# Then
                 DPKNgayRa.Value = obj.NgayRa
@@ -236,6 +237,8 @@ Public Class frmDATA_FODoan
         m_CurrDoan.Key = m_CurrDoan.ID.ToString
 
         m_CurrDoans.Add(m_CurrDoan, m_CurrDoan.Key)
+        ' The new group can be deleted, even after Delete was turned off at position 0.
+        cmdCancel.Enabled = True
         If m_CurrDoans.Count > 1 Then
             cmdNext.Enabled = True
             cmdBack.Enabled = True
@@ -356,84 +359,88 @@ Public Class frmDATA_FODoan
             End If
         End With
     End Sub
-    Private Sub ReadValueDoanKhachCI()
-        If Not mCurrKhach Is Nothing Then
-            Dim objName As Object
-            With mCurrKhach
-                .TenKhach = txtTenKhach.Text.Trim
-                ' Converting through ToShortDateString drops the time of day, so only the date is
-                ' stored.
-                .NgaySinh = Convert.ToDateTime(Me.DPKNgaySinh.Value.ToShortDateString)
-                .QuocTich = txtQuocTich.Text
-                .SoHoChieu = txtSoHoChieu.Text
-                .NgayCap = Convert.ToDateTime(Me.DPKNgayCap.Value.ToShortDateString)
-                .SoVISA = txtSoVisa.Text
-                .NgayHetHanVS = Convert.ToDateTime(Me.DPKNgayHetHan.Value.ToShortDateString)
-                .THeTamTru = txtTheTamTru.Text
-                .SoNhapCanh = txtSoNhapCanh.Text
-                .NGayNhapCanh = Convert.ToDateTime(Me.DPKNgayNhapCanh.Value.ToShortDateString)
-                .NgayXuatCanh = Convert.ToDateTime(Me.DPKNgayXuatCanh.Value.ToShortDateString)
-                .CuaKHauVao = txtCuaKhau.Text
-                .MaSoChuyenBay = txtMSChuyenBay.Text
-                .MucDich = txtMucDich.Text
-                .CoQuan = txtCoQuan.Text
-                .DienThoai = txtDienThoai.Text
-                .DiaChiCQ = txtDiaChi.Text
-                ' There is no Try here, so a non-numeric room number, deposit or discount throws
-                ' out to the calling handler. The reset value "000" converts to 0.
-                .SoPhong = CInt(txtSoPhong.Text)
-                .DatCoc = CDbl(txtDatCoc.Text)
-                .GiamGia = CDbl(txtGiamGia.Text)
-                .Status = 1
-                .TGTN = CDate(Now.ToShortDateString & " " & oControl.GetServerTime)
-                ' Guest arrival and departure are taken from the group tab's pickers.
-                .NgayVao = CDate(Me.DPKNgayVao.Value)
-                .NgayRa = CDate(Me.DPKNgayRa.Value)
-                If Not CBOGioiTinh.SelectedItem Is Nothing Then
-                    ' With Option Strict Off, ID, FlagToString, giaVND and giaUSD are resolved at
-                    ' run time, so the selected items must expose these members.
-                    objName = CType(CBOGioiTinh.SelectedItem, Object)
-                    .GioiTInh = objName.ID
-                End If
-                If Not CBOLoaiPhong.SelectedItem Is Nothing Then
-                    objName = CType(CBOLoaiPhong.SelectedItem, Object)
-                    .LoaiPhong = objName.ID
-                End If
-
-                If Not CBOGiaPhong.SelectedItem Is Nothing Then
-                    objName = CType(CBOGiaPhong.SelectedItem, Object)
-                    ' The VND price is stored only when the item is flagged enStyleVND; any other
-                    ' flag stores giaUSD.
-                    If objName.FlagToString = enumStyleMoney.enStyleVND Then
-                        .GiaPhong = Convert.ToDouble(objName.giaVND)
-                    Else
-                        .GiaPhong = Convert.ToDouble(objName.giaUSD)
+    Private Function ReadValueDoanKhachCI() As Boolean
+        Try
+            If Not mCurrKhach Is Nothing Then
+                Dim objName As Object
+                With mCurrKhach
+                    .TenKhach = txtTenKhach.Text.Trim
+                    ' Converting through ToShortDateString drops the time of day, so only the date is
+                    ' stored.
+                    .NgaySinh = Convert.ToDateTime(Me.DPKNgaySinh.Value.ToShortDateString)
+                    .QuocTich = txtQuocTich.Text
+                    .SoHoChieu = txtSoHoChieu.Text
+                    .NgayCap = Convert.ToDateTime(Me.DPKNgayCap.Value.ToShortDateString)
+                    .SoVISA = txtSoVisa.Text
+                    .NgayHetHanVS = Convert.ToDateTime(Me.DPKNgayHetHan.Value.ToShortDateString)
+                    .THeTamTru = txtTheTamTru.Text
+                    .SoNhapCanh = txtSoNhapCanh.Text
+                    .NGayNhapCanh = Convert.ToDateTime(Me.DPKNgayNhapCanh.Value.ToShortDateString)
+                    .NgayXuatCanh = Convert.ToDateTime(Me.DPKNgayXuatCanh.Value.ToShortDateString)
+                    .CuaKHauVao = txtCuaKhau.Text
+                    .MaSoChuyenBay = txtMSChuyenBay.Text
+                    .MucDich = txtMucDich.Text
+                    .CoQuan = txtCoQuan.Text
+                    .DienThoai = txtDienThoai.Text
+                    .DiaChiCQ = txtDiaChi.Text
+                    ' A non-numeric room number, deposit or discount throws; the Catch below reports it
+                    ' and returns False. The reset value "000" converts to 0.
+                    .SoPhong = CInt(txtSoPhong.Text)
+                    .DatCoc = CDbl(txtDatCoc.Text)
+                    .GiamGia = CDbl(txtGiamGia.Text)
+                    .Status = 1
+                    .TGTN = CDate(Now.ToShortDateString & " " & oControl.GetServerTime)
+                    ' Guest arrival and departure are taken from the group tab's pickers.
+                    .NgayVao = CDate(Me.DPKNgayVao.Value)
+                    .NgayRa = CDate(Me.DPKNgayRa.Value)
+                    If Not CBOGioiTinh.SelectedItem Is Nothing Then
+                        ' With Option Strict Off, ID, FlagToString, giaVND and giaUSD are resolved at
+                        ' run time, so the selected items must expose these members.
+                        objName = CType(CBOGioiTinh.SelectedItem, Object)
+                        .GioiTInh = objName.ID
                     End If
-                End If
-                If Not CBOLoaiTien.SelectedItem Is Nothing Then
-                    objName = CType(CBOLoaiTien.SelectedItem, Object)
-                    .LoaiTien = objName.ID
-                End If
+                    If Not CBOLoaiPhong.SelectedItem Is Nothing Then
+                        objName = CType(CBOLoaiPhong.SelectedItem, Object)
+                        .LoaiPhong = objName.ID
+                    End If
 
-            End With
-        End If
-    End Sub
+                    If Not CBOGiaPhong.SelectedItem Is Nothing Then
+                        objName = CType(CBOGiaPhong.SelectedItem, Object)
+                        ' The VND price is stored only when the item is flagged enStyleVND; any other
+                        ' flag stores giaUSD.
+                        If objName.FlagToString = enumStyleMoney.enStyleVND Then
+                            .GiaPhong = Convert.ToDouble(objName.giaVND)
+                        Else
+                            .GiaPhong = Convert.ToDouble(objName.giaUSD)
+                        End If
+                    End If
+                    If Not CBOLoaiTien.SelectedItem Is Nothing Then
+                        objName = CType(CBOLoaiTien.SelectedItem, Object)
+                        .LoaiTien = objName.ID
+                    End If
+
+                End With
+            End If
+            Return True
+        Catch ErrEx As System.Exception
+            MessageBox.Show(ErrEx.Message.ToString, "Thông báo", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Function
     Private Sub WriteValueKhachCI()
         If Not mCurrKhach Is Nothing Then
             Dim obj As clsDATA_FOKhach = mCurrKhach
             txtTenKhach.Text = obj.TenKhach
-            ' The formatted string is turned back into a Date under the current culture. The date
-            ' survives unchanged only where that culture reads day before month.
-            DPKNgaySinh.Value = Format(obj.NgaySinh, "dd/MM/yyyy")
+            ' Only the date part is shown, whatever the culture's day and month order.
+            DPKNgaySinh.Value = obj.NgaySinh.Date
             txtQuocTich.Text = obj.QuocTich
             txtSoHoChieu.Text = obj.SoHoChieu
-            DPKNgayCap.Value = Format(obj.NgayCap, "dd/MM/yyyy")
+            DPKNgayCap.Value = obj.NgayCap.Date
             txtSoVisa.Text = obj.SoVISA
-            DPKNgayHetHan.Value = Format(obj.NgayHetHanVS, "dd/MM/yyyy")
+            DPKNgayHetHan.Value = obj.NgayHetHanVS.Date
             txtTheTamTru.Text = obj.THeTamTru
             txtSoNhapCanh.Text = obj.SoNhapCanh
-            DPKNgayNhapCanh.Value = Format(obj.NGayNhapCanh, "dd/MM/yyyy")
-            DPKNgayXuatCanh.Value = Format(obj.NgayXuatCanh, "dd/MM/yyyy")
+            DPKNgayNhapCanh.Value = obj.NGayNhapCanh.Date
+            DPKNgayXuatCanh.Value = obj.NgayXuatCanh.Date
             txtCuaKhau.Text = obj.CuaKHauVao
             txtMSChuyenBay.Text = obj.MaSoChuyenBay
             txtMucDich.Text = obj.MucDich
@@ -563,15 +570,12 @@ Public Class frmDATA_FODoan
             If Not m_CurrDoan Is Nothing Then
                 If m_CurrDoan.Childrents.Exists(IndexKhach - 1) Then
                     IndexKhach = IndexKhach - 1
-                    If IndexKhach = m_CurrDoans.Count Then cmdNext.Enabled = False
-                    If IndexKhach > 1 Then cmdBack_Khach.Enabled = True
+                    If IndexKhach = 1 Then cmdBack_Khach.Enabled = False
+                    If IndexKhach < m_CurrDoan.Childrents.Count Then cmdNext_Khach.Enabled = True
                     mCurrKhach = m_CurrDoan.Childrents.GetItem(IndexKhach)
                     WriteValueKhachCI()
                 End If
             End If
-            ' Clearing the flag makes both guest Back and guest Next do nothing until the group is
-            ' changed again.
-            flagChangeDoan = False
         End If
     End Sub
 
@@ -581,7 +585,7 @@ Public Class frmDATA_FODoan
             If Not m_CurrDoan Is Nothing Then
                 If m_CurrDoan.Childrents.Exists(IndexKhach + 1) Then
                     IndexKhach = IndexKhach + 1
-                    If IndexKhach = m_CurrDoans.Count Then cmdNext.Enabled = False
+                    If IndexKhach = m_CurrDoan.Childrents.Count Then cmdNext_Khach.Enabled = False
                     If IndexKhach > 1 Then cmdBack_Khach.Enabled = True
                     mCurrKhach = m_CurrDoan.Childrents.GetItem(IndexKhach)
                     WriteValueKhachCI()
@@ -608,6 +612,7 @@ Public Class frmDATA_FODoan
                 .ID = MaxIDKhach
                 .Key = (.ID).ToString
                 m_CurrDoan.Childrents.Add(mCurrKhach, .Key)
+                cmdCancel_Khach.Enabled = True
                 ' The colon puts both assignments inside the single-line If, so both buttons are
                 ' enabled only when the group has more than one guest.
                 If m_CurrDoan.Childrents.Count > 1 Then cmdNext_Khach.Enabled = True : cmdBack_Khach.Enabled = True
@@ -619,7 +624,7 @@ Public Class frmDATA_FODoan
 
     Private Sub cmdOK_Khach_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK_Khach.Click
         If CheckValidateKhach() Then
-            ReadValueDoanKhachCI()
+            If Not ReadValueDoanKhachCI() Then Exit Sub
             ' Each save appends another entry for the room in txtSoPhong, so saving the same guest
             ' twice lists its room twice.
             If m_ListPhongs Is Nothing Then
@@ -633,7 +638,8 @@ Public Class frmDATA_FODoan
             oControl.SaveDoans(m_CurrDoans)
             m_CurrDoan = GetCurrDoan
             If Not m_CurrDoan Is Nothing AndAlso m_CurrDoan.Childrents.Exists(IndexKhach) Then mCurrKhach = m_CurrDoan.Childrents.GetItem(IndexKhach)
-            bSaveDoan = False
+            ' Guest Save stays disabled until txt_KhachChanged sees another edit.
+            bSaveKhach = False
             cmdOK_Khach.Enabled = bSaveKhach
         Else
             MessageBox.Show("Bạn chưa nhập đủ các thông tin của khách hàng", "Thông báo", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -693,8 +699,7 @@ Public Class frmDATA_FODoan
         If bIsAddNew = (TabControl1.SelectedTab Is Me.TabDSDoan) Then
             If flagInitControl Then
                 If CheckValidate() Then
-                    ReadValueDoanCI()
-                    zNewKhach__()
+                    If ReadValueDoanCI() Then zNewKhach__() Else TabControl1.SelectedTab = tabThongTinDoan
                 Else
                     TabControl1.SelectedTab = tabThongTinDoan
                     MessageBox.Show("Bạn chưa nhập đủ các thông tin của đoàn", "Thông báo", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -703,7 +708,7 @@ Public Class frmDATA_FODoan
         ElseIf bIsAddNew = (TabControl1.SelectedTab Is Me.tabThongTinDoan) Then
             If flagInitControlKhach Then
                 If CheckValidateKhach() Then
-                    ReadValueDoanKhachCI()
+                    If Not ReadValueDoanKhachCI() Then TabControl1.SelectedTab = TabDSDoan
                 Else
                     TabControl1.SelectedTab = TabDSDoan
                     MessageBox.Show("Bạn chưa nhập đủ các thông tin của khách hàng", "Thông báo", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -713,10 +718,10 @@ Public Class frmDATA_FODoan
     End Sub
     Private Function CheckSelectRoom() As Boolean
         If txtSoPhong.Text.Trim.Length > 0 Then
-            ' A plain substring test, not case-sensitive, against the room list shown in
-            ' lbaDSPhong. With a list of "101,102", an entry of "10" or "1" also passes. A blank
-            ' entry leaves the function at its default of False.
-            dim idx as integer=InStr(lbaDSPhong.Text.Trim, txtSoPhong.Text.Trim, CompareMethod.Text)
+            ' The entry must be one of the rooms in the list shown in lbaDSPhong. With a list of
+            ' "101,102", an entry of "10" or "1" does not pass. A blank entry leaves the function
+            ' at its default of False.
+            dim idx as integer=Array.IndexOf(Split(lbaDSPhong.Text.Trim, ","), txtSoPhong.Text.Trim) + 1
             If idx > 0 Then
                 CheckSelectRoom = True
             Else
@@ -757,6 +762,7 @@ Public Class frmDATA_FODoan
             lbaDSPhong.Text = txtTenPhong.Text.Trim
         Else
             MessageBox.Show("Số phòng " & sValueErr & " không tồn tại", "Thông báo", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            e.Cancel = True
             txtTenPhong.Focus()
             txtTenPhong.SelectAll()
         End If
@@ -768,6 +774,7 @@ Public Class frmDATA_FODoan
     Private Sub txtSoPhong_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtSoPhong.Validating
         If CheckSelectRoom() = False Then
             MessageBox.Show("Bận hẫy nhập lại số phòng", "Thông báo", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            e.Cancel = True
             txtSoPhong.Focus()
             txtSoPhong.SelectAll()
         End If

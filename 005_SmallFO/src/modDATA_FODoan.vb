@@ -21,11 +21,13 @@ Module modDATA_FODoan
         End If
         Load = New clsDATA_FODoans
         oRSReader = ExcuteQuery(sKey, mSQLConnect)
-        Do While oRSReader.Read
+        Do While Not oRSReader Is Nothing AndAlso oRSReader.Read
             oDATA_FODoan = New clsDATA_FODoan
             ReadFromRS2Obj(oRSReader, oDATA_FODoan)
             ' Only groups with a guest type above zero get ObjLoaiKhach set.
             If oDATA_FODoan.LoaiKhach > 0 Then
+                ' Each group gets a guest type object of its own.
+                IndexGuest = New BLData60.BLIndex("DMUC_FOGuestType")
                 IndexGuest.ID = oDATA_FODoan.LoaiKhach
                 IndexGuest.Load()
                 oDATA_FODoan.ObjLoaiKhach = IndexGuest
@@ -40,7 +42,7 @@ Module modDATA_FODoan
             oDATA_FODoan = Nothing
         Loop
         oDATA_FODoan = Nothing
-        If Not oRSReader.IsClosed Then oRSReader.Close()
+        If Not oRSReader Is Nothing AndAlso Not oRSReader.IsClosed Then oRSReader.Close()
         oRSReader = Nothing
     End Function
 
@@ -54,7 +56,7 @@ Module modDATA_FODoan
         If Len(Trim(szSQL)) > 0 Then
             zDATA_FODoans = New clsDATA_FODoans
             oRSReader = ExcuteQuery(szSQL, mSQLConnect)
-            Do While oRSReader.Read
+            Do While Not oRSReader Is Nothing AndAlso oRSReader.Read
                 oDATA_FODoan = New clsDATA_FODoan
                 ReadFromRS2Obj(oRSReader, oDATA_FODoan)
                 oDATA_FODoan.SetDataChange()
@@ -80,10 +82,10 @@ Module modDATA_FODoan
             If oDATA_FODoan.StyleSave <> enumStyleSave.enStyleSave_NewDel Then
                 SaveDetail(oDATA_FODoan, mSQLConnect, 0, True)
             End If
-            ' Only records left in enStyleLoad after saving go into the new collection. Deleted
-            ' records and records in enStyleNone are dropped. Inserted ones stay because
+            ' Only records left in enStyleLoad after saving go into the new collection, with
+            ' those whose insert failed. Deleted records are dropped. Inserted ones stay because
             ' SaveDetail switches them to enStyleLoad.
-            If oDATA_FODoan.StyleSave = enumStyleSave.enStyleSave_Update Then
+            If oDATA_FODoan.StyleSave = enumStyleSave.enStyleSave_Update Or oDATA_FODoan.StyleSave = enumStyleSave.enStyleSave_New Then
                 sKey = oDATA_FODoan.Key
                 BAgent.Add(oDATA_FODoan.Copy, sKey)
                 oDATA_FODoan.Key = sKey
@@ -103,6 +105,7 @@ Module modDATA_FODoan
         Dim table As String
         table = oDATA_FODoan.TableDATA_FODoan.TableDATA_FODoan.szNameTable
         sPrimarykey = oDATA_FODoan.TableDATA_FODoan.TableDATA_FODoan.szID
+        Dim iStyleSave As enumStyleSave = oDATA_FODoan.StyleSave
         Select Case oDATA_FODoan.StyleSave
             Case enumStyleSave.enStyleSave_New
                 ' A nonzero IDNew is taken as the last number used, so a caller passing one
@@ -136,8 +139,12 @@ Module modDATA_FODoan
         End Select
         ' A state with no case above leaves szSQL empty, and then nothing is executed.
         If Trim(szSQL) <> "" And oDATA_FODoan.StyleSave <> enumStyleSave.enStyleSave_NewDel Then
-            ExcuteNoQuery(szSQL, mSQLConnect)
-            oDATA_FODoan.SetDataChange()
+            If ExcuteNoQuery(szSQL, mSQLConnect) Then
+                oDATA_FODoan.SetDataChange()
+            Else
+                ' A failed statement leaves the record as it was, so a failed insert stays new.
+                oDATA_FODoan.StyleSave = iStyleSave
+            End If
         End If
         If isSaveChild Then
             ' Guests are saved after the group row, and only while the group is live.

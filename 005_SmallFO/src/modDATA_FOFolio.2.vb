@@ -19,7 +19,7 @@ Public Module modDATA_FOFolio
 
         rs = ExcuteQuery(szSQL, mSQLConnect)
 
-        While rs.Read
+        While Not rs Is Nothing AndAlso rs.Read
             A_clsDATA_FOFolio = New clsDATA_FOFolio
             ReadFromRS2Obj(rs, A_clsDATA_FOFolio)
             ' Loaded records are marked SS_UPDATE and keyed by ID, so a later Save issues an
@@ -31,7 +31,7 @@ Public Module modDATA_FOFolio
             A_clsDATA_FOFolio = Nothing
         End While
         A_clsDATA_FOFolio = Nothing
-        If rs.IsClosed = False Then
+        If Not rs Is Nothing AndAlso rs.IsClosed = False Then
             rs.Close()
         End If
         Load = B_clsDATA_FOFolios
@@ -47,7 +47,7 @@ Public Module modDATA_FOFolio
 
             rs = ExcuteQuery(szSQL, mSQLConnect)
 
-            While rs.Read
+            While Not rs Is Nothing AndAlso rs.Read
                 A_clsDATA_FOFolio = New clsDATA_FOFolio
                 ReadFromRS2Obj(rs, A_clsDATA_FOFolio)
                 A_clsDATA_FOFolio.SetDataChange()
@@ -71,14 +71,14 @@ Public Module modDATA_FOFolio
         Dim oDATA_FOFolio As clsDATA_FOFolio
         Dim FTemp As New clsDATA_FOFolios
         ' Every record that is not SS_STATIC is saved. The caller's collection is then replaced
-        ' with copies of records that are SS_UPDATE after saving, which includes new inserts.
-        ' Deleted and static records are dropped.
+        ' with copies of records that are SS_UPDATE after saving, which includes new inserts, and
+        ' of new records whose insert failed. Deleted and static records are dropped.
         For Each oDATA_FOFolio In oDATA_FOFolios
 
             If oDATA_FOFolio.StyleSave <> enumStyleSave.enStyleSave_NewDel Then
                 SaveDetail(oDATA_FOFolio, mSQLConnect, 0, True)
             End If
-            If oDATA_FOFolio.StyleSave = enumStyleSave.enStyleSave_Update Then
+            If oDATA_FOFolio.StyleSave = enumStyleSave.enStyleSave_Update Or oDATA_FOFolio.StyleSave = enumStyleSave.enStyleSave_New Then
                 Dim oTemp As clsDATA_FOFolio
                 oTemp = CType(oDATA_FOFolio.Copy, clsDATA_FOFolio)
                 FTemp.Add(oTemp, oDATA_FOFolio.Key)
@@ -100,6 +100,7 @@ Public Module modDATA_FOFolio
         Dim szID As String = oDATA_FOFolio.TableDATA_FOFolio.TableDATA_FOFolio.szID
 
         Dim szSQL As String = Nothing
+        Dim iStyleSave As enumStyleSave = oDATA_FOFolio.StyleSave
         Select Case oDATA_FOFolio.StyleSave
             Case enumStyleSave.enStyleSave_New
 
@@ -124,8 +125,12 @@ Public Module modDATA_FOFolio
         ' States other than insert, update or delete leave szSQL Nothing, which Trim turns into
         ' "", so nothing runs.
         If Trim(szSQL) <> "" And oDATA_FOFolio.StyleSave <> enumStyleSave.enStyleSave_NewDel Then
-            ExcuteNoQuery(szSQL, mSQLConnect)
-            oDATA_FOFolio.SetDataChange()
+            If ExcuteNoQuery(szSQL, mSQLConnect) Then
+                oDATA_FOFolio.SetDataChange()
+            Else
+                ' A failed statement leaves the record as it was, so a failed insert stays new.
+                oDATA_FOFolio.StyleSave = iStyleSave
+            End If
         End If
 
         If Not isSaveChild Then

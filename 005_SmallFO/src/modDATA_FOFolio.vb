@@ -7,6 +7,8 @@ Public Class clsDATA_FOFolio
     Inherits CObjectEx
 
     Private m_ID As Integer
+    ' The stored row's ID, taken at each SetDataChange, so an update still finds that row.
+    Private m_ID_Old As Integer
     Public m_ID_Change As Boolean
     Private m_Parent As Integer
     Public m_Parent_Change As Boolean
@@ -267,6 +269,7 @@ Public Class clsDATA_FOFolio
             ' setters above can raise flags on the new object, and these lines then overwrite them
             ' with this object's exact flags.
             .m_ID_Change = m_ID_Change
+            .m_ID_Old = m_ID_Old
             .m_Parent_Change = m_Parent_Change
             .m_IDKhach_Change = m_IDKhach_Change
             .m_SoPhong_Change = m_SoPhong_Change
@@ -283,9 +286,9 @@ Public Class clsDATA_FOFolio
             .m_TGTN_Change = m_TGTN_Change
             .m_NGayVao_Change = m_NGayVao_Change
             .m_NgayRa_Change = m_NgayRa_Change
-            ' StyleSave is assigned through its setter on a new object whose state starts at
-            ' eNone, so the eNone-to-eDDeleted rewrite in that setter applies here too.
-            .StyleSave = m_styleSave
+            ' The state is copied to the field, not through the setter, so a stored row marked
+            ' deleted stays deleted instead of becoming new-deleted.
+            .m_styleSave = m_styleSave
             .Key = m_Key
         End With
         Copy = objCopy
@@ -322,6 +325,7 @@ Public Class clsDATA_FOFolio
     ''' column. Key and StyleSave are not touched.
     ''' </summary>
     Public Overrides Sub SetDataChange(ByVal Value As Boolean)
+        m_ID_Old = m_ID
         m_ID_Change = Value
         m_Parent_Change = Value
         m_IDKhach_Change = Value
@@ -417,7 +421,7 @@ Public Class clsDATA_FOFolio
             ' the comma after the last SET item, e.g. "UPDATE T SET A = 1,B = 2," becomes "UPDATE
             ' T SET A = 1,B = 2".
             If Len(sqlUpdate) > 0 Then sqlUpdate = Left$(sqlUpdate, Len(sqlUpdate) - 1)
-            sqlUpdate = sqlUpdate & " WHERE " & TableDATA_FOFolio.TableDATA_FOFolio.szID & " = " & m_ID
+            sqlUpdate = sqlUpdate & " WHERE " & TableDATA_FOFolio.TableDATA_FOFolio.szID & " = " & IIf(m_ID_Change, m_ID_Old, m_ID)
 
         End If
     End Function

@@ -26,7 +26,7 @@ Module modDATA_FOKhach
         oTemp3 = New clsDATA_FOKhachs
         rs = ExcuteQuery(sSQL, mSQLConnect)
 
-        Do While rs.Read
+        Do While Not rs Is Nothing AndAlso rs.Read
             oTemp1 = New clsDATA_FOKhach
             ReadFromRS2Obj(rs, oTemp1)
             oTemp1.SetDataChange()
@@ -40,7 +40,7 @@ Module modDATA_FOKhach
 
         ' Closing frees the connection, which can have only one open reader at a time. LoadCheckIn
         ' calls this once per group on the same connection.
-        If Not rs.IsClosed Then rs.Close()
+        If Not rs Is Nothing AndAlso Not rs.IsClosed Then rs.Close()
 
         Load = oTemp3
 
@@ -61,7 +61,7 @@ Module modDATA_FOKhach
             oTemp3 = New clsDATA_FOKhachs
             rs = ExcuteQuery(szSQL, mSQLConnect)
 
-            Do While rs.Read
+            Do While Not rs Is Nothing AndAlso rs.Read
                 oTemp1 = New clsDATA_FOKhach
                 ReadFromRS2Obj(rs, oTemp1)
                 oTemp1.SetDataChange()
@@ -89,7 +89,8 @@ Module modDATA_FOKhach
         Dim sKey As Object
 
         ' Rows are checked after SaveDetail, so the StyleSave a row has after saving decides
-        ' whether a copy is kept. Every other row is dropped from the result.
+        ' whether a copy is kept: stored rows, and new rows whose insert failed. Every other row
+        ' is dropped from the result.
         oTemp2 = New clsDATA_FOKhachs
         For Each oTemp In oDATA_FOKhachs
             If oTemp.StyleSave <> enumStyleSave.enStyleSave_NewDel Then
@@ -97,7 +98,7 @@ Module modDATA_FOKhach
                 ' again.
                 SaveDetail(oTemp, mSQLConnect, 0)
             End If
-            If oTemp.StyleSave = enumStyleSave.enStyleSave_Update Then
+            If oTemp.StyleSave = enumStyleSave.enStyleSave_Update Or oTemp.StyleSave = enumStyleSave.enStyleSave_New Then
                 oTempNew = CType(oTemp.Copy, clsDATA_FOKhach)
                 oTemp2.Add(oTempNew, oTemp.Key)
             End If
@@ -121,6 +122,7 @@ Module modDATA_FOKhach
 
 		szNameTable = oDATA_FOKhach.TableDATA_FOKhach.TableDATA_FOKhach.szNameTable
 		szKey = oDATA_FOKhach.TableDATA_FOKhach.TableDATA_FOKhach.szID
+        Dim iStyleSave As enumStyleSave = oDATA_FOKhach.StyleSave
         Select Case oDATA_FOKhach.StyleSave
             Case enumStyleSave.enStyleSave_New
                 ' An IDNew of 0 means the highest ID is read from the table. A non-zero value is
@@ -143,10 +145,12 @@ Module modDATA_FOKhach
 
         ' sSQL stays empty for any other StyleSave, so nothing is executed.
         If Trim(sSQL) <> "" And oDATA_FOKhach.StyleSave <> enumStyleSave.enStyleSave_NewDel Then
-            ExcuteNoQuery(sSQL, mSQLConnect)
-            ' If ExcuteNoQuery throws, this is not reached, but the ID and key changed above stay
-            ' changed.
-            oDATA_FOKhach.SetDataChange()
+            If ExcuteNoQuery(sSQL, mSQLConnect) Then
+                oDATA_FOKhach.SetDataChange()
+            Else
+                ' A failed statement leaves the record as it was, so a failed insert stays new.
+                oDATA_FOKhach.StyleSave = iStyleSave
+            End If
         End If
 
         If isSaveChild Then

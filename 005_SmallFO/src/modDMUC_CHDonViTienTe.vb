@@ -21,7 +21,7 @@ Module modDMUC_CHDonViTienTe
         Dim oDMUC_CHDonViTienTes As New clsDMUC_CHDonViTienTes
 
         rsData = ExcuteQuery(sSQL, mSQLConnect)
-        While rsData.Read
+        While Not rsData Is Nothing AndAlso rsData.Read
             oDMUC_CHDonViTienTe = New clsDMUC_CHDonViTienTe
 
             ReadFromRS2Obj(rsData, oDMUC_CHDonViTienTe)
@@ -36,7 +36,7 @@ Module modDMUC_CHDonViTienTe
             oDMUC_CHDonViTienTe = Nothing
         End While
         oDMUC_CHDonViTienTe = Nothing
-        If Not rsData.IsClosed Then rsData.Close()
+        If Not rsData Is Nothing AndAlso Not rsData.IsClosed Then rsData.Close()
         rsData = Nothing
 
         Load = oDMUC_CHDonViTienTes
@@ -56,7 +56,7 @@ Module modDMUC_CHDonViTienTe
             oDMUC_CHDonViTienTes = New clsDMUC_CHDonViTienTes
 
             rsData = ExcuteQuery(szSQL, mSQLConnect)
-            While rsData.Read
+            While Not rsData Is Nothing AndAlso rsData.Read
                 oDMUC_CHDonViTienTe = New clsDMUC_CHDonViTienTe
 
                 ReadFromRS2Obj(rsData, oDMUC_CHDonViTienTe)
@@ -139,9 +139,13 @@ Module modDMUC_CHDonViTienTe
 
         ' StyleNo rows and empty statements send nothing.
         If Not Trim(sSQL) = "" And Not oDMUC_CHDonViTienTe.StyleSave = enumStyleSave.enStyleSave_NewDel Then
-            ExcuteNoQuery(sSQL, mSQLConnect)
             ' Change flags are cleared after the statement is sent.
-            oDMUC_CHDonViTienTe.SetDataChange(False)
+            If ExcuteNoQuery(sSQL, mSQLConnect) Then
+                oDMUC_CHDonViTienTe.SetDataChange(False)
+            Else
+                ' A failed statement leaves the record as it was, so a failed insert stays new.
+                oDMUC_CHDonViTienTe.StyleSave = iStyleSave
+            End If
         End If
     End Sub
 End Module

@@ -16,7 +16,7 @@ Module modDMUC_CHGiaPhong
 		End If
 		Load = New clsDMUC_CHGiaPhongs
 		oRSReader = ExcuteQuery(sKey, mADOSQL)
-		Do While oRSReader.Read
+		Do While Not oRSReader Is Nothing AndAlso oRSReader.Read
             oDMUC_CHGiaPhong = New clsDMUC_CHGiaPhong
             ReadFromRS2Obj(oRSReader, oDMUC_CHGiaPhong)
             oDMUC_CHGiaPhong.setDataChange()
@@ -26,7 +26,7 @@ Module modDMUC_CHGiaPhong
 			oDMUC_CHGiaPhong = Nothing
 		Loop 
 		oDMUC_CHGiaPhong = Nothing
-        If Not oRSReader.IsClosed Then
+        If Not oRSReader Is Nothing AndAlso Not oRSReader.IsClosed Then
             oRSReader.Close()
         End If
         oRSReader = Nothing
@@ -39,7 +39,7 @@ Module modDMUC_CHGiaPhong
         If Len(Trim(szSQL)) > 0 Then
             zDMUC_CHGiaPhongs = New clsDMUC_CHGiaPhongs
             oRSReader = ExcuteQuery(szSQL, mADOSQL)
-            Do While oRSReader.Read
+            Do While Not oRSReader Is Nothing AndAlso oRSReader.Read
                 oDMUC_CHGiaPhong = New clsDMUC_CHGiaPhong
                 ReadFromRS2Obj(oRSReader, oDMUC_CHGiaPhong)
                 oDMUC_CHGiaPhong.setDataChange()
@@ -57,8 +57,9 @@ Module modDMUC_CHGiaPhong
         LoadByQuery = zDMUC_CHGiaPhongs
     End Function
 	''' <summary>
-	''' Private, so only this module can call it. Records not left in enStyleLoad after saving are
-	''' dropped from the rebuilt collection, and that collection replaces the caller's.
+	''' Private, so only this module can call it. Records not left in enStyleLoad after saving, other
+	''' than new ones whose insert failed, are dropped from the rebuilt collection, and that
+	''' collection replaces the caller's.
 	''' </summary>
 	Private Sub Save(ByRef oDMUC_CHGiaPhongs As clsDMUC_CHGiaPhongs, ByRef mADOSQL As SqlConnection)
 		Dim oDMUC_CHGiaPhong As clsDMUC_CHGiaPhong
@@ -67,7 +68,7 @@ Module modDMUC_CHGiaPhong
 		For	Each oDMUC_CHGiaPhong In oDMUC_CHGiaPhongs
 			' IDNew is passed as 0, so each insert reads the current maximum ID.
 			If oDMUC_CHGiaPhong.StyleSave <> enumStyleSave.enStyleSave_NewDel Then SaveDetail(oDMUC_CHGiaPhong, mADOSQL, 0, True)
-			If oDMUC_CHGiaPhong.StyleSave = enumStyleSave.enStyleSave_Update Then
+			If oDMUC_CHGiaPhong.StyleSave = enumStyleSave.enStyleSave_Update Or oDMUC_CHGiaPhong.StyleSave = enumStyleSave.enStyleSave_New Then
 				sKey = oDMUC_CHGiaPhong.Key
 				BAgent.Add(oDMUC_CHGiaPhong.Copy, sKey)
 				oDMUC_CHGiaPhong.Key = sKey
@@ -84,6 +85,7 @@ Module modDMUC_CHGiaPhong
         Dim table As String
         table = oDMUC_CHGiaPhong.TableDMUC_CHGiaPhong.TableDMUC_CHGiaPhong.szNameTable
         sPrimarykey = oDMUC_CHGiaPhong.TableDMUC_CHGiaPhong.TableDMUC_CHGiaPhong.szID
+        Dim iStyleSave As enumStyleSave = oDMUC_CHGiaPhong.StyleSave
         Select Case oDMUC_CHGiaPhong.StyleSave
             Case enumStyleSave.enStyleSave_New
                 ' A nonzero IDNew is taken as the last number used. Example: a stored maximum of
@@ -100,9 +102,13 @@ Module modDMUC_CHGiaPhong
                 szSQL = oDMUC_CHGiaPhong.sqlDelete
         End Select
         If Trim(szSQL) <> "" And oDMUC_CHGiaPhong.StyleSave <> enumStyleSave.enStyleSave_NewDel Then
-            ExcuteNoQuery(szSQL, mADOSQL)
             ' With the flags cleared, a repeat update sends nothing until a field changes again.
-            oDMUC_CHGiaPhong.setDataChange(False)
+            If ExcuteNoQuery(szSQL, mADOSQL) Then
+                oDMUC_CHGiaPhong.setDataChange(False)
+            Else
+                ' A failed statement leaves the record as it was, so a failed insert stays new.
+                oDMUC_CHGiaPhong.StyleSave = iStyleSave
+            End If
         End If
     End Sub
 

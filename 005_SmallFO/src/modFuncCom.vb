@@ -67,7 +67,7 @@ Module modFuncCom
     ''' <summary>
     ''' The reader is returned open, and the caller must close it. SqlClient allows only one open
     ''' reader per connection unless MARS is enabled. On error the message is shown and Nothing is
-    ''' returned.
+    ''' returned, which the callers read as no rows.
     ''' </summary>
     Public Function ExcuteQuery(ByVal szSQL As String, ByVal mSQLConnect As SqlClient.SqlConnection) As SqlDataReader
         Try
@@ -82,18 +82,19 @@ Module modFuncCom
         End Try
     End Function
     ''' <summary>
-    ''' Errors are shown in a message box and are not rethrown to the caller.
+    ''' Errors are shown in a message box and are not rethrown to the caller; the result is False.
     ''' </summary>
-    Public Sub ExcuteNoQuery(ByVal szSQL As String, ByVal mSQLConnect As SqlClient.SqlConnection)
+    Public Function ExcuteNoQuery(ByVal szSQL As String, ByVal mSQLConnect As SqlClient.SqlConnection) As Boolean
         Try
             Dim mSQLComd As SqlClient.SqlCommand = mSQLConnect.CreateCommand
             mSQLComd.CommandText = szSQL
             mSQLComd.CommandType = CommandType.Text
             mSQLComd.ExecuteNonQuery()
+            Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Thông báo", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-    End Sub
+    End Function
 
     ''' <summary>
     ''' Commas and points are removed before the test, so 1,234.50 is checked as 123450 and passes.
