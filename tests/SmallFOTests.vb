@@ -77,22 +77,27 @@ Public Class SmallFOTests
         UI.Press(f, "cmdOK_Khach")
     End Sub
 
-    ''' <summary>Checks a group out through the menu and returns the message naming its rooms.</summary>
-    Private Shared Function CheckOut(ByVal tenDoan As String) As String
+    ''' <summary>
+    ''' Checks groups out, one after another in one check-out list, and returns the message
+    ''' naming the last one's rooms.
+    ''' </summary>
+    Private Shared Function CheckOut(ByVal ParamArray tenDoans As String()) As String
         UI.Click(UI.MenuItem("mnuToolsCheckOut"))
         Dim f As Form = UI.WaitForm("frmListCheckOut")
         Dim lv As ListView = UI.Ctl(Of ListView)(f, "lvwListCO")
-        UI.OnUI(Sub()
-                    Dim row = lv.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = tenDoan)
-                    row.Selected = True
-                    row.Focused = True
-                End Sub)
-        UI.Press(f, "cmdCheckOut")
-        CheckOut = UI.AnswerMessage()
+        For Each tenDoan In tenDoans
+            UI.OnUI(Sub()
+                        Dim row = lv.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = tenDoan)
+                        row.Selected = True
+                        row.Focused = True
+                    End Sub)
+            UI.Press(f, "cmdCheckOut")
+            CheckOut = UI.AnswerMessage()
+        Next
         Dim left = UI.OnUI(Function() lv.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToList())
         UI.Press(f, "cmdCancel")
         UI.WaitClosed(f)
-        Assert.DoesNotContain(tenDoan, left)
+        Assert.Empty(left.Intersect(tenDoans))
     End Function
 
     Private Shared Function Khach(ByVal column As String, ByVal tenKhach As String) As Object
@@ -116,9 +121,11 @@ Public Class SmallFOTests
     End Sub
     <Fact>
     Public Sub CheckOutBillsTheNightsIntoTheFolioAndFreesTheRooms()
+        CheckIn("Đoàn H", 0, {"Đinh Hoa"}, {"101"}, 0)
         CheckIn("Đoàn B", 3, {"Lê Cúc", "Phạm Dũng"}, {"103", "104"}, 1)
         Dim afterNoon As Boolean = CDate(UI.Scalar("SELECT GETDATE()")).Hour >= 16
-        Assert.Contains("103,104", CheckOut("Đoàn B"))
+        ' The second check-out of the list reports only its own rooms.
+        Assert.Contains("103,104", CheckOut("Đoàn H", "Đoàn B"))
 
         For Each guest In {"Lê Cúc", "Phạm Dũng"}
             Dim id = Khach("ID", guest)
@@ -155,6 +162,17 @@ Public Class SmallFOTests
         Assert.Equal(1000000.0, Khach("GiaPhong", "Hoàng Em"))
         Assert.Equal(Date.Today, CDate(Khach("NgayVao", "Hoàng Em")).Date)
         Assert.Equal(201, Khach("SoPhong", "Mai Lan"))
+
+        ' A room with no guest, typed after an occupied one, moves no one.
+        UI.Click(UI.MenuItem("mnuToolsChuyenPhong"))
+        f = UI.WaitForm("frmChuyenPhong")
+        Enter(f, "txtPhongCu", "202", "cmdOK")
+        Enter(f, "txtPhongCu", "204", "cmdOK")
+        UI.Type(f, "txtPhongMoi", "203")
+        UI.Press(f, "cmdOK")
+        UI.WaitClosed(f)
+        Assert.Equal(202, Khach("SoPhong", "Hoàng Em"))
+        Assert.Equal(1, UI.Scalar("SELECT COUNT(*) FROM DATA_FOFolio WHERE IDKhach = @p0", id))
     End Sub
 
     <Fact>
@@ -162,6 +180,12 @@ Public Class SmallFOTests
         UI.Click(UI.MenuItem("mnuToolsCheckIn"))
         Dim f As Form = UI.WaitForm("frmDATA_FODoan")
         EnterGroup(f, "Đoàn E", 1, {"Đỗ Hà", "Ngô Ích"}, {"101", "102"}, 0)
+        ' Guest Save waits for the next edit; guest Back and Next step through the guests.
+        Assert.False(UI.OnUI(Function() UI.Ctl(Of Button)(f, "cmdOK_Khach").Enabled))
+        UI.Press(f, "cmdBack_Khach")
+        Assert.Equal("Đỗ Hà", UI.OnUI(Function() UI.Ctl(Of TextBox)(f, "txtTenKhach").Text))
+        UI.Press(f, "cmdNext_Khach")
+        Assert.Equal("Ngô Ích", UI.OnUI(Function() UI.Ctl(Of TextBox)(f, "txtTenKhach").Text))
         UI.Press(f, "cmdCancel_Khach")
         Assert.Equal("Đỗ Hà", UI.OnUI(Function() UI.Ctl(Of TextBox)(f, "txtTenKhach").Text))
         UI.Press(f, "cmdOK_Khach")
@@ -210,6 +234,10 @@ Public Class SmallFOTests
         Dim f As Form = UI.WaitForm("frmDATA_FODoan")
         UI.Press(f, "cmdOk")
         Assert.Equal("Bạn chưa nhập đủ các thông tin của đoàn", UI.AnswerMessage())
+        ' Delete of the only group turns Delete off; a new group turns it on again.
+        UI.Press(f, "cmdCancel")
+        UI.Press(f, "cmdNew")
+        Assert.True(UI.OnUI(Function() UI.Ctl(Of Button)(f, "cmdCancel").Enabled))
         Enter(f, "txtTenPhong", "104,999", "txtGhiChu")
         Assert.Equal("Số phòng 999, không tồn tại", UI.AnswerMessage())
         Enter(f, "txtTenPhong", "204", "txtGhiChu")
@@ -219,6 +247,15 @@ Public Class SmallFOTests
         ShowTab(f, 1)
         Enter(f, "txtSoPhong", "203", "txtDatCoc")
         Assert.Equal("Bận hẫy nhập lại số phòng", UI.AnswerMessage())
+        ' A deposit that is not a number is reported, and the guest is not saved.
+        UI.OnUI(Sub()
+                    For Each t In UI.Ctl(Of TabControl)(f, "TabControl1").TabPages(1).Controls.OfType(Of TextBox)()
+                        t.Text = "x"
+                    Next
+                End Sub)
+        Enter(f, "txtSoPhong", "204", "txtDatCoc")
+        UI.Press(f, "cmdOK_Khach")
+        Assert.Contains("""x""", UI.AnswerMessage())
         UI.Press(f, "cmdNone")
         UI.WaitClosed(f)
         Assert.Equal(0, UI.Scalar("SELECT COUNT(*) FROM DATA_FODoan WHERE SoGPDuLich = @p0", "x"))
@@ -247,5 +284,6 @@ Public Class SmallFOTests
         Assert.True(folios.Exists(saved.ID.ToString))
         folios.StyleSave = PublicDefine.enumStyleSave.enStyleSave_Delete
         Assert.Equal(PublicDefine.enumStyleSave.enStyleSave_Delete, saved.StyleSave)
+        Assert.Equal(PublicDefine.enumStyleSave.enStyleSave_Delete, saved.Copy().StyleSave)
     End Sub
 End Class
