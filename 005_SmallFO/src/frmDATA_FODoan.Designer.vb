@@ -232,6 +232,8 @@ Partial Public Class frmDATA_FODoan
 		'
 		'cmdNone
 		'
+		' Closing the form does not wait for the room boxes to be valid.
+		Me.cmdNone.CausesValidation = False
 		Me.cmdNone.DialogResult = System.Windows.Forms.DialogResult.OK
 		Me.cmdNone.Image = CType(resources.GetObject("cmdNone.Image"), System.Drawing.Image)
 		Me.cmdNone.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
