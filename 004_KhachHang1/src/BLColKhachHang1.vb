@@ -804,7 +804,8 @@ Public Class BLColKhachHang1
     Public Sub Remove(ByRef mObj As BLKhachHang1)
         ' This removes the entry that holds mObj, whatever its key. Nothing happens when mObj is
         ' not in the collection.
-        If mCol.IndexOfValue(mObj) >= 0 Then mCol.RemoveAt(mCol.IndexOfValue(mObj))
+        Dim nPos As Integer = mCol.IndexOfValue(mObj)
+        If nPos >= 0 Then mCol.RemoveAt(nPos)
     End Sub
 
     '-------------------------------------------------------------------------------------
