@@ -177,7 +177,7 @@ ShowError:
         DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
-    Private Sub frmChiTietGiaoDichNhaHang_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmChiTietDinhMuc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         cmdOk.NotifyDefault(True)
         cmdOk.Enabled = False
         If mvarInputData Then
@@ -286,15 +286,15 @@ ShowError:
             ' Widths are fractions of the list width. At 416 the columns are 68, 208, 42, 42 and
             ' 42, leaving 14 unused.
             lvChiTiet.Columns.Add("Mã", CInt(1.3 * (mWidth) / 8), HorizontalAlignment.Left)
-            lvChiTiet.Columns.Add("Tên", CInt(CType((4 * mWidth / 8), Single)), HorizontalAlignment.Left)
-            lvChiTiet.Columns.Add("S.L.", CInt(CType(mWidth / 10, Single)), HorizontalAlignment.Left)
-            lvChiTiet.Columns.Add("Đ.V", CInt(CType(mWidth / 10, Single)), HorizontalAlignment.Right)
-            lvChiTiet.Columns.Add("Đ.G", CInt(CType(mWidth / 10, Single)), HorizontalAlignment.Right)
+            lvChiTiet.Columns.Add("Tên", CInt(4 * mWidth / 8), HorizontalAlignment.Left)
+            lvChiTiet.Columns.Add("S.L.", CInt(mWidth / 10), HorizontalAlignment.Left)
+            lvChiTiet.Columns.Add("Đ.V", CInt(mWidth / 10), HorizontalAlignment.Right)
+            lvChiTiet.Columns.Add("Đ.G", CInt(mWidth / 10), HorizontalAlignment.Right)
 
             lvNhom.Columns.Clear()
             mWidth = lvNhom.Width
             ' At a width of 110 the single group column is 90.
-            lvNhom.Columns.Add("Nhóm", CInt(CType(mWidth - 20, Single)), HorizontalAlignment.Left)
+            lvNhom.Columns.Add("Nhóm", CInt(mWidth - 20), HorizontalAlignment.Left)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, mObject.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -304,7 +304,7 @@ ShowError:
     ''' This runs on Leave, not on every keystroke. Blank text keeps the previous results. chkLike
     ''' switches from a starts-with match to a contains match.
     ''' </summary>
-    Private Sub txtTen_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTen.Leave
+    Private Sub txtTen_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTen.Leave
         Dim mItem As BLVatTu1
         Try
             If txtTen.Text.Trim = "" Then Exit Sub
