@@ -13,7 +13,7 @@ Imports Folio05
 Partial Public Class frmGiaoDichNhaHang
     Inherits System.Windows.Forms.Form
 
-	'B1: cac bien can thiet
+	'cac bien can thiet
     Private mvarCol As BFOColGiaoDichNhaHang
     ''' <summary>
     ''' Shared, so one value serves every open instance of this form and lives for the whole process
@@ -217,7 +217,7 @@ Partial Public Class frmGiaoDichNhaHang
     Friend WithEvents tblCancellation As Xceed.SmartUI.Controls.ToolBar.Tool
     Friend WithEvents lblTotalOrder As System.Windows.Forms.Label
     Friend WithEvents ContextMenu1 As System.Windows.Forms.ContextMenu
-    Friend WithEvents mnuFreeChare As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuFreeCharge As System.Windows.Forms.MenuItem
     Friend WithEvents Label20 As System.Windows.Forms.Label
     Friend WithEvents Label21 As System.Windows.Forms.Label
     Friend WithEvents txtSpecialsTaxValue As System.Windows.Forms.TextBox

@@ -65,7 +65,7 @@ Partial Public Class frmMDIMain
     Friend WithEvents imgSmart As System.Windows.Forms.ImageList
     Friend WithEvents mnuSystemChangePassword As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents mnuSystemChangeUser As Xceed.SmartUI.Controls.MenuBar.MenuItem
-    Friend WithEvents mnnuSystemPrintSetup As Xceed.SmartUI.Controls.MenuBar.MenuItem
+    Friend WithEvents mnuSystemPrintSetup As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents mnuSystemExit As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents SeparatorMenuItem1 As Xceed.SmartUI.Controls.MenuBar.SeparatorMenuItem
     Friend WithEvents SeparatorMenuItem2 As Xceed.SmartUI.Controls.MenuBar.SeparatorMenuItem
@@ -81,7 +81,7 @@ Partial Public Class frmMDIMain
     Friend WithEvents mnuSMToolsSearchGuest As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents SeparatorMenuItem20 As Xceed.SmartUI.Controls.MenuBar.SeparatorMenuItem
     Friend WithEvents mnuSMToolsOptions As Xceed.SmartUI.Controls.MenuBar.MenuItem
-    Friend WithEvents mnuSMWindowsCasade As Xceed.SmartUI.Controls.MenuBar.MenuItem
+    Friend WithEvents mnuSMWindowsCascade As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents mnuSMWindowsHorizontally As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents mnuSMWindowsVertically As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents mnuSMHelpIndex As Xceed.SmartUI.Controls.MenuBar.MenuItem
@@ -129,7 +129,7 @@ Partial Public Class frmMDIMain
     ''' Opening and closing a cashier shift are separate items. They are declared next to each other
     ''' so the shift commands appear together in the system menu.
     ''' </summary>
-    Friend WithEvents mnuSystemNewCahier As Xceed.SmartUI.Controls.MenuBar.MenuItem
+    Friend WithEvents mnuSystemNewCashier As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents mnuSystemCloseCashier As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents SeparatorMenuItem3 As Xceed.SmartUI.Controls.MenuBar.SeparatorMenuItem
     Friend WithEvents mnuFBTransactionList1 As Xceed.SmartUI.Controls.MenuBar.MenuItem
@@ -175,7 +175,7 @@ Partial Public Class frmMDIMain
     Friend WithEvents mnuContextRemoveAll As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SeparatorMenuItem12 As Xceed.SmartUI.Controls.MenuBar.SeparatorMenuItem
     Friend WithEvents mnuToolNormOfMeals As Xceed.SmartUI.Controls.MenuBar.MenuItem
-    Friend WithEvents mnuReportsItemsCamcelled As Xceed.SmartUI.Controls.MenuBar.MenuItem
+    Friend WithEvents mnuReportsItemsCancelled As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents mnuReportByPaymentMethod As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents mnuToolMonitoring As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents mnuSystemChangeUIVietnam As Xceed.SmartUI.Controls.MenuBar.MenuItem
@@ -200,7 +200,7 @@ Partial Public Class frmMDIMain
     Friend WithEvents mnuReportsCashierControl3 As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents mnuReportsSoldItemType3 As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents mnuDoanhThuTheoCongTy As Xceed.SmartUI.Controls.MenuBar.MenuItem
-    Friend WithEvents mnuDounhThuTheoCongTy_All As Xceed.SmartUI.Controls.MenuBar.MenuItem
+    Friend WithEvents mnuDoanhThuTheoCongTy_All As Xceed.SmartUI.Controls.MenuBar.MenuItem
     Friend WithEvents SeparatorMenuItem24 As Xceed.SmartUI.Controls.MenuBar.SeparatorMenuItem
     Friend WithEvents SeparatorMenuItem25 As Xceed.SmartUI.Controls.MenuBar.SeparatorMenuItem
     Friend WithEvents SeparatorMenuItem26 As Xceed.SmartUI.Controls.MenuBar.SeparatorMenuItem
