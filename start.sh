@@ -5,7 +5,7 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 export LANG=en_AU.UTF-8 MONO_IOMAP=all
-bin=002_FBManagement/src/bin/Debug/net48
+bin=FBManagement/bin/Debug/net48
 [ -f "$bin/FBManagement.exe" ] || dotnet build Enterprise.slnx -nologo -v q
 if ! (exec 3<>/dev/tcp/127.0.0.1/14330) 2>/dev/null; then
   mkdir -p data
