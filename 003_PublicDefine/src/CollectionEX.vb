@@ -12,16 +12,15 @@ Public MustInherit Class CollectionEX
     MustOverride Function CreateObjectCollection() As CollectionEX
 
     Protected Function Add(ByRef oWi As CObjectEx, ByRef sKey As Object) As CObjectEx
-        Dim mWi As CObjectEx = oWi
-        mWi.Key = Convert.ToString(sKey)
+        oWi.Key = Convert.ToString(sKey)
         ' An empty key adds the item without a key, so it can only be reached by index. A
         ' duplicate key makes Add throw.
         If Convert.ToString(sKey) <> "" Then
-            mCol.Add(mWi, Convert.ToString(sKey))
+            mCol.Add(oWi, Convert.ToString(sKey))
         Else
-            mCol.Add(mWi)
+            mCol.Add(oWi)
         End If
-        Return mWi
+        Return oWi
     End Function
 
     Public Function GetEnumerator() As System.Collections.IEnumerator Implements IEnumerable.GetEnumerator

@@ -40,21 +40,19 @@ Public Class FormatNumber
     End Sub
 
     Public Function SeparatorDecimal() As String
-        Dim ln, Result As Integer
+        Dim Result As Integer
         Dim s As StringBuilder = New StringBuilder(10)
         Result = GetLocaleInfo(LOCALE_USER_DEFAULT, LOCALE_SDECIMAL, s, s.Capacity)
-        ln = Result
         ' GetLocaleInfo counts the terminating null, so one is subtracted. For example, ","
         ' returns 2 and keeps 1 character.
-        Return s.ToString.Substring(0, ln - 1)
+        Return s.ToString.Substring(0, Result - 1)
     End Function
 
     Public Function SeparatorThousand() As String
-        Dim ln, Result As Integer
+        Dim Result As Integer
         Dim s As StringBuilder = New StringBuilder(10)
         Result = GetLocaleInfo(LOCALE_USER_DEFAULT, LOCALE_STHOUSAND, s, s.Capacity)
-        ln = Result
-        Return s.ToString.Substring(0, ln - 1)
+        Return s.ToString.Substring(0, Result - 1)
     End Function
 
     Public Sub SetStringFormat()
@@ -76,12 +74,10 @@ Public Class FormatNumber
 #Region "FUNCTION"
 
     Private Sub InitNumberFormatInfor()
-        Dim oInfoText As CultureInfo
         If oInfor Is Nothing Then
-            oInfoText = CultureInfo.InstalledUICulture
             ' Cloned so the separator changes below never touch the culture's own NumberFormat.
             ' The clone is made once and then reused.
-            oInfor = oInfoText.NumberFormat.Clone
+            oInfor = CultureInfo.InstalledUICulture.NumberFormat.Clone
         End If
         With oInfor
             .NumberGroupSizes = New Integer() {3}
