@@ -105,14 +105,12 @@ Public Class BLColKhachHang1
         ' and the result is False.
         Dim cmd As New SqlClient.SqlCommand
         Dim Reader As SqlDataReader
-        Dim sSQL, strKey As String
-        Dim Value, DataRow As Object
+        Dim DataRow As Object
         Dim al As ArrayList
         Dim mObj As BLKhachHang1
         Dim Values() As Object
         Try
-            sSQL = TableName + "_Load_All"
-            cmd.CommandText = sSQL
+            cmd.CommandText = TableName + "_Load_All"
             cmd.Connection = DBWork
             cmd.CommandType = CommandType.StoredProcedure
             Reader = cmd.ExecuteReader
@@ -218,14 +216,12 @@ Public Class BLColKhachHang1
         ' LoadAll, but it goes through ACCWork and the children's Load(True).
         Dim cmd As New OleDb.OleDbCommand
         Dim Reader As OleDb.OleDbDataReader
-        Dim sSQL As String
-        Dim Value, DataRow As Object
+        Dim DataRow As Object
         Dim al As ArrayList
         Dim mObj As BLKhachHang1
         Dim Values() As Object
         Try
-            sSQL = TableName + "_Load_All"
-            cmd.CommandText = sSQL
+            cmd.CommandText = TableName + "_Load_All"
             cmd.Connection = ACCWork
             cmd.CommandType = CommandType.StoredProcedure
             Reader = cmd.ExecuteReader
@@ -317,14 +313,12 @@ Public Class BLColKhachHang1
     Public Function LoadByMa(ByRef Ma As String) As Boolean
         Dim cmd As New SqlClient.SqlCommand
         Dim Reader As SqlDataReader
-        Dim sSQL, strKey As String
-        Dim Value, DataRow As Object
+        Dim DataRow As Object
         Dim al As ArrayList
         Dim mObj As BLKhachHang1
         Dim Values() As Object
         Try
-            sSQL = TableName + "_Load_ByMa"
-            cmd.CommandText = sSQL
+            cmd.CommandText = TableName + "_Load_ByMa"
             cmd.Connection = DBWork
             ' Only Ma is passed, and matching is done by TableName_Load_ByMa. Every row it returns
             ' is added, not just the first.
@@ -418,14 +412,12 @@ Public Class BLColKhachHang1
     Public Function LoadByMa(ByRef Ma As String, ByRef IsAccess As Boolean) As Boolean
         Dim cmd As New OleDb.OleDbCommand
         Dim Reader As OleDb.OleDbDataReader
-        Dim sSQL As String
-        Dim Value, DataRow As Object
+        Dim DataRow As Object
         Dim al As ArrayList
         Dim mObj As BLKhachHang1
         Dim Values() As Object
         Try
-            sSQL = TableName + "_Load_ByMa"
-            cmd.CommandText = sSQL
+            cmd.CommandText = TableName + "_Load_ByMa"
             cmd.Connection = ACCWork
             ' OleDb passes parameters by position, so the name @mvarMa is not matched against the
             ' procedure's parameter names.
@@ -518,14 +510,12 @@ Public Class BLColKhachHang1
     Public Function LoadLikeMa(ByRef Ma As String) As Boolean
         Dim cmd As New SqlClient.SqlCommand
         Dim Reader As SqlDataReader
-        Dim sSQL, strKey As String
-        Dim Value, DataRow As Object
+        Dim DataRow As Object
         Dim al As ArrayList
         Dim mObj As BLKhachHang1
         Dim Values() As Object
         Try
-            sSQL = TableName + "_Load_LikeMa"
-            cmd.CommandText = sSQL
+            cmd.CommandText = TableName + "_Load_LikeMa"
             cmd.Connection = DBWork
             ' No wildcard is added here. Ma is sent exactly as given, and any partial-match rule
             ' lives in TableName_Load_LikeMa.
@@ -620,14 +610,12 @@ Public Class BLColKhachHang1
     Public Function LoadLikeMa(ByRef Ma As String, ByRef IsAccess As Boolean) As Boolean
         Dim cmd As New OleDb.OleDbCommand
         Dim Reader As OleDb.OleDbDataReader
-        Dim sSQL As String
-        Dim Value, DataRow As Object
+        Dim DataRow As Object
         Dim al As ArrayList
         Dim mObj As BLKhachHang1
         Dim Values() As Object
         Try
-            sSQL = TableName + "_Load_LikeMa"
-            cmd.CommandText = sSQL
+            cmd.CommandText = TableName + "_Load_LikeMa"
             cmd.Connection = ACCWork
             cmd.Parameters.Add("@mvarMa", Ma)
             cmd.CommandType = CommandType.StoredProcedure

@@ -44,11 +44,8 @@ Public Class BLKhachHang1
         Dim drTmp As SqlClient.SqlDataReader = Nothing
         Try
 
-            ' Design the Stored Procedure.
-            Dim strSQL As String = TableName & "_Load"
-
             ' Define the command.
-            cmdTmp.CommandText = strSQL
+            cmdTmp.CommandText = TableName & "_Load"
 
             ' Define the connection to database.
             cmdTmp.Connection = MyBase.DBWork
@@ -136,11 +133,8 @@ Public Class BLKhachHang1
         Dim drTmp As OleDb.OleDbDataReader = Nothing
         Try
 
-            ' Design the Stored Procedure.
-            Dim strSQL As String = TableName & "_Load"
-
             ' Define the command.
-            cmdTmp.CommandText = strSQL
+            cmdTmp.CommandText = TableName & "_Load"
 
             ' Define the connection to database.
             cmdTmp.Connection = MyBase.ACCWork
@@ -226,11 +220,8 @@ Public Class BLKhachHang1
         Dim drTmp As SqlClient.SqlDataReader = Nothing
         Try
 
-            ' Design the Stored Procedure.
-            Dim strSQL As String = TableName & "_Load_ByMa"
-
             ' Define the command.
-            cmdTmp.CommandText = strSQL
+            cmdTmp.CommandText = TableName & "_Load_ByMa"
 
             ' Define the connection to database.
             cmdTmp.Connection = MyBase.DBWork
@@ -306,11 +297,8 @@ Public Class BLKhachHang1
         Dim drTmp As OleDb.OleDbDataReader = Nothing
         Try
 
-            ' Design the Stored Procedure.
-            Dim strSQL As String = TableName & "_Load_ByMa"
-
             ' Define the command.
-            cmdTmp.CommandText = strSQL
+            cmdTmp.CommandText = TableName & "_Load_ByMa"
 
             ' Define the connection to database.
             cmdTmp.Connection = MyBase.ACCWork

@@ -15,8 +15,7 @@ Partial Friend Class frmKhachHang1
     ''' This currently always returns True.
     ''' </summary>
     Private Function CheckValid() As Boolean
-        Dim mvarValid As Boolean = True
-        CheckValid = mvarValid
+        Return True
     End Function
 
     Private mvarCol As BLColKhachHang1
@@ -120,7 +119,7 @@ Partial Friend Class frmKhachHang1
                                                             txtGhiChu.TextChanged
 
         ' This only ever enables the button; clearing the name later leaves it enabled.
-        If Me.txtTen.Text.ToString.Trim <> "" Then Me.cmdOk.Enabled = True
+        If Me.txtTen.Text.Trim <> "" Then Me.cmdOk.Enabled = True
     End Sub
 
     Private mvarIsSaveInput As Boolean

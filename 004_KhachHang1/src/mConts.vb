@@ -17,7 +17,7 @@ Module mConts
 	''' <summary>
 	''' No digit is forced before the point: 0.5 shows as .50, 1234.5 as 1,234.50.
 	''' </summary>
-	Public Const FORMAT_CURRENTCY As String = "###,###.00"
+	Public Const FORMAT_CURRENCY As String = "###,###.00"
 	Public Const ZENLETEC_ROOT_TREEVIEW As String = "BNHROOTTREE"
 	Public Const ZENLETEC_MIN_DATE As Date = #1/1/1900#
     Public sTitle As String = "Contoso ERP library class for customer"
