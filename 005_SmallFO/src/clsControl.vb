@@ -91,7 +91,7 @@ Friend Class clsControl
         Dim sSql As String
         ' The column name comes from the guest table entry, and both tables map it to Status. Only
         ' groups with Status 1 are loaded.
-        sSql = oTemp.sqlSelect & " WHERE " & oTemp.TableDATA_FODoan.TableDATA_FOKhach.szStatus & " = " & CType(1, String)
+        sSql = oTemp.sqlSelect & " WHERE " & oTemp.TableDATA_FODoan.TableDATA_FOKhach.szStatus & " = " & enumStyleCheckIO.enStyleCheckIn
         oTmp = modDATA_FODoan.LoadByQuery(m_SqlConnect, sSql)
         If isLoadChildrent Then
             For Each oTemp In oTmp
@@ -136,7 +136,7 @@ Friend Class clsControl
         If Not Rs Is Nothing AndAlso Rs.Read Then
             dT = CDate(Rs.GetValue(0))
         Else
-            dT = #1/1/1900#
+            dT = BNH_MIN_DATE
         End If
         If Not Rs Is Nothing AndAlso Not Rs.IsClosed Then Rs.Close()
         Rs = Nothing

@@ -60,7 +60,7 @@ Public Class clsWithCheckOut
                 ' ToString keeps the time even at midnight, where CStr drops it.
                 NgayGio = Split(.NgayVao.ToString, " ")
                 ' The time column is left blank when the arrival date is 1/1/1900.
-                oItem.SubItems.Add(If(CDate(NgayGio.GetValue(0)) <> #1/1/1900#, CStr(NgayGio.GetValue(1)), ""))
+                oItem.SubItems.Add(If(CDate(NgayGio.GetValue(0)) <> BNH_MIN_DATE, CStr(NgayGio.GetValue(1)), ""))
                 oItem.SubItems.Add(.NgayRa.ToShortDateString)
             End With
             oItem.Tag = oObjDoan
@@ -149,8 +149,7 @@ Public Class clsWithCheckOut
 
             With oObjKhach
                 .SetDataChange(False)
-                ' 2 is the checked-out status, the same value as enStyleCheckOut.
-                .Status = 2
+                .Status = enumStyleCheckIO.enStyleCheckOut
                 .TGTN = CDate(Now.ToShortDateString & " " & oControl.GetServerTime)
             End With
 
@@ -162,7 +161,7 @@ Public Class clsWithCheckOut
         Next
         With oDoan
             .SetDataChange(False)
-            .Status = 2
+            .Status = enumStyleCheckIO.enStyleCheckOut
             .TGTN = CDate(Now.ToShortDateString & " " & oControl.GetServerTime)
         End With
         Call modDATA_FOFolio.Save(oDataFolios, m_SQLConnect)

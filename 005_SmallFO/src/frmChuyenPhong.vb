@@ -76,7 +76,7 @@ Public Class frmChuyenPhong
             oKhachs = modDATA_FOKhach.LoadByQuery(m_SqlConnect, szSQL)
             ' Guests who have left the room are loaded too; the in-house one (Status 1) is moved.
             For Each oKhach As clsDATA_FOKhach In oKhachs
-                If oKhach.Status = 1 Then
+                If oKhach.Status = enumStyleCheckIO.enStyleCheckIn Then
                     oObjKhach = oKhach
                     bFlag = True
                     Exit For
@@ -103,7 +103,7 @@ Public Class frmChuyenPhong
     ''' <summary>
     ''' Enter moves focus on, which also fires txtPhongCu's Validating lookup.
     ''' </summary>
-    Private Sub txt_TextChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPhongMoi.KeyUp, txtPhongCu.KeyUp
+    Private Sub txt_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPhongMoi.KeyUp, txtPhongCu.KeyUp
         If e.KeyData = Keys.Enter Then
             SendKeys.Send("{TAB}")
         End If
@@ -143,11 +143,11 @@ Public Class frmChuyenPhong
         If Not Me.CBOLoaiTien.SelectedItem Is Nothing Then
             Dim szText As String = CType(Me.CBOLoaiTien.SelectedItem, clsDMUC_CHDonViTienTe).Ten.Trim
             If szText = "VND" Then
-                iReturn = 1
+                iReturn = enumStyleMoney.enStyleVND
             ElseIf szText = "USD" Then
-                iReturn = 2
+                iReturn = enumStyleMoney.enStyleUSD
             ElseIf szText = "EURO" Then
-                iReturn = 5
+                iReturn = enumStyleMoney.enStyleEURO
             Else
                 iReturn = 0
             End If
@@ -180,14 +180,14 @@ Public Class frmChuyenPhong
             With oDataFolio
                 ' Every folio line written here has ID 1 and Key "1".
                 .ID = 1
-                .StyleSave = 0
+                .StyleSave = enumStyleSave.enStyleSave_New
                 .Key = .ID.ToString
                 .FlagType = 0
                 .Status = 0
                 .NguoiDung = 0
                 .CapDo = 0
                 .TGTN = Convert.ToDateTime(Now.ToShortDateString & " " & oControl.GetServerTime)
-                .SoLuong = Convert.ToInt32(intngayO)
+                .SoLuong = intngayO
                 .DonGia = dblGiaPhong
                 .IDKhach = oObjKhach.ID
                 .ThanhTien = dblThanhTien 'Them 28-Apr-2003
@@ -209,7 +209,7 @@ Public Class frmChuyenPhong
         '----------------------------------------------------------
         Dim oItem As Object
         With oObjKhach
-            .StyleSave = 1
+            .StyleSave = enumStyleSave.enStyleSave_Update
             .SoPhong = txtPhongMoi.Text.Trim
             ' Combines the picked check-in date with the server's time of day.
             .NgayVao = Convert.ToDateTime(DPKNgayVao.Value.ToShortDateString & " " & oControl.GetServerTime)

@@ -143,7 +143,7 @@ Public Class frmDATA_FODoan
                 .NgayRa = Convert.ToDateTime(DPKNgayRa.Value)
                 .TruongDoan = txtTruongDoan.Text.Trim
                 .TGTN = CDate(oControl.GetServerTime)
-                .Status = 1
+                .Status = enumStyleCheckIO.enStyleCheckIn
                 .GhiChu = txtGhiChu.Text.Trim
                 .SoDT = txtSoDT.Text.Trim
                 .SoPhong = txtTenPhong.Text.Trim
@@ -169,14 +169,14 @@ Public Class frmDATA_FODoan
             txtSoLuongPhong.Text = obj.SoLuongPhong
             txtDenTu.Text = obj.DenTu
             arrArray = Split(obj.NgayVao, " ")
-            If Convert.ToDateTime(arrArray.GetValue(0)) <> #1/1/1900# Then
+            If Convert.ToDateTime(arrArray.GetValue(0)) <> BNH_MIN_DATE Then
                 DPKNgayVao.Value = Convert.ToDateTime(arrArray.GetValue(0))
                 txtThoigian.Text = obj.NgayVao.ToLongTimeString
             End If
-            If obj.NgayRa <> #1/1/1900# Then
+            If obj.NgayRa <> BNH_MIN_DATE Then
                 DPKNgayRa.Value = obj.NgayRa
             Else
-                DPKNgayRa.Value = #1/1/1900#
+                DPKNgayRa.Value = BNH_MIN_DATE
             End If
             txtTruongDoan.Text = obj.TruongDoan
             txtSoDT.Text = obj.SoDT
@@ -388,7 +388,7 @@ Public Class frmDATA_FODoan
                     .SoPhong = CInt(txtSoPhong.Text)
                     .DatCoc = CDbl(txtDatCoc.Text)
                     .GiamGia = CDbl(txtGiamGia.Text)
-                    .Status = 1
+                    .Status = enumStyleCheckIO.enStyleCheckIn
                     .TGTN = CDate(Now.ToShortDateString & " " & oControl.GetServerTime)
                     ' Guest arrival and departure are taken from the group tab's pickers.
                     .NgayVao = CDate(Me.DPKNgayVao.Value)

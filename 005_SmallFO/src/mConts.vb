@@ -74,7 +74,7 @@ Module mConts
     ''' Output is the same as FORMAT_NUMBER. The group separator repeats, so 1234567.5 still shows
     ''' as 1,234,567.50.
     ''' </summary>
-    Public Const FORMAT_CURRENTCY As String = "###,###.00"
+    Public Const FORMAT_CURRENCY As String = "###,###.00"
     Public Const STR_NO_RIGHT As String = "Bạn không có quyền sử dụng chức năng này!"
     Public Const STR_NO_DIST As String = "This Document Don't Distribution To You"
     Public Const CST_DIRECTORY_CODE As String = "BOD"

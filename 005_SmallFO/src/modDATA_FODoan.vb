@@ -10,17 +10,17 @@ Module modDATA_FODoan
 
         Dim oRSReader As SqlDataReader
         Dim oDATA_FODoan As New clsDATA_FODoan
-        Dim sKey As String
+        Dim sSQL As String
 
         ' The filter is applied only when a field name is given and the value is above zero;
         ' otherwise every group is read.
         If Trim(sFieldWhere) <> "" And szValue > 0 Then
-            sKey = oDATA_FODoan.sqlSelect & " WHERE " & sFieldWhere & " = " & szValue
+            sSQL = oDATA_FODoan.sqlSelect & " WHERE " & sFieldWhere & " = " & szValue
         Else
-            sKey = oDATA_FODoan.sqlSelect
+            sSQL = oDATA_FODoan.sqlSelect
         End If
         Load = New clsDATA_FODoans
-        oRSReader = ExcuteQuery(sKey, mSQLConnect)
+        oRSReader = ExcuteQuery(sSQL, mSQLConnect)
         Do While Not oRSReader Is Nothing AndAlso oRSReader.Read
             oDATA_FODoan = New clsDATA_FODoan
             ReadFromRS2Obj(oRSReader, oDATA_FODoan)
@@ -35,7 +35,7 @@ Module modDATA_FODoan
 
             oDATA_FODoan.SetDataChange()
             oDATA_FODoan.Key = oDATA_FODoan.ID
-            ' Loaded rows are marked enStyleLoad, so a later Save sends an update rather than an
+            ' Loaded rows are marked enStyleSave_Update, so a later Save sends an update rather than an
             ' insert.
             oDATA_FODoan.StyleSave = enumStyleSave.enStyleSave_Update
             Load.Add(oDATA_FODoan, oDATA_FODoan.Key)

@@ -8,11 +8,8 @@ Module modDATA_FOKhach
 	Public Function Load(ByRef mSQLConnect As SqlConnection, Optional ByRef sFieldWhere As String = "", Optional ByRef szValue As Integer = 0) As clsDATA_FOKhachs
         Dim rs As SqlDataReader
         Dim oTemp1 As New clsDATA_FOKhach
-        Dim oTemp2 As clsDATA_FOKhachs
         Dim oTemp3 As clsDATA_FOKhachs
         Dim sSQL As String
-        Dim oTemp As clsDATA_FOKhach
-        Dim sKey As Object
 
         ' The filter is used only when sFieldWhere is non-blank and szValue is above zero. With a
         ' value of 0 or less the WHERE is dropped and every guest row is loaded. sFieldWhere goes
@@ -33,7 +30,7 @@ Module modDATA_FOKhach
             ' The key is the ID as text, so ID 15 gives key "15", the same key SaveDetail sets
             ' after an insert.
             oTemp1.Key = CStr(oTemp1.ID)
-            oTemp1.StyleSave = 1
+            oTemp1.StyleSave = enumStyleSave.enStyleSave_Update
             oTemp3.Add(oTemp1, oTemp1.Key)
             oTemp1 = Nothing
         Loop
@@ -50,10 +47,7 @@ Module modDATA_FOKhach
     Public Function LoadByQuery(ByRef mSQLConnect As SqlConnection, ByRef szSQL As String) As clsDATA_FOKhachs
         Dim rs As SqlDataReader
         Dim oTemp1 As New clsDATA_FOKhach
-        Dim oTemp2 As clsDATA_FOKhachs
         Dim oTemp3 As clsDATA_FOKhachs
-        Dim oTemp As clsDATA_FOKhach
-        Dim sKey As Object
 
         ' For a blank query no command runs and the function returns Nothing, not an empty
         ' collection.
@@ -66,7 +60,7 @@ Module modDATA_FOKhach
                 ReadFromRS2Obj(rs, oTemp1)
                 oTemp1.SetDataChange()
                 oTemp1.Key = CStr(oTemp1.ID)
-                oTemp1.StyleSave = 1
+                oTemp1.StyleSave = enumStyleSave.enStyleSave_Update
                 oTemp3.Add(oTemp1, oTemp1.Key)
                 oTemp1 = Nothing
             Loop
@@ -83,10 +77,7 @@ Module modDATA_FOKhach
     Public Sub Save(ByRef oDATA_FOKhachs As clsDATA_FOKhachs, ByRef mSQLConnect As SqlConnection)
         Dim oTemp As clsDATA_FOKhach
         Dim oTemp2 As clsDATA_FOKhachs
-        Dim oTemp3 As Object
-        Dim IDNew As Integer
         Dim oTempNew As clsDATA_FOKhach
-        Dim sKey As Object
 
         ' Rows are checked after SaveDetail, so the StyleSave a row has after saving decides
         ' whether a copy is kept: stored rows, and new rows whose insert failed. Every other row
@@ -135,7 +126,7 @@ Module modDATA_FOKhach
                 oDATA_FOKhach.ID = IDNew
                 ' The key follows the new ID so it matches the key Load gives.
                 oDATA_FOKhach.Key = CStr(oDATA_FOKhach.ID)
-                oDATA_FOKhach.StyleSave = 1
+                oDATA_FOKhach.StyleSave = enumStyleSave.enStyleSave_Update
                 sSQL = oDATA_FOKhach.sqlInsert()
             Case enumStyleSave.enStyleSave_Update
                 sSQL = oDATA_FOKhach.sqlUpdate

@@ -6,16 +6,16 @@ Module modDMUC_CHGiaPhong
 	Function Load(ByRef mADOSQL As SqlConnection, Optional ByRef sFieldWhere As String = "", Optional ByRef szValue As Integer = 0) As clsDMUC_CHGiaPhongs
         Dim oRSReader As SqlDataReader
 		Dim oDMUC_CHGiaPhong As New clsDMUC_CHGiaPhong
-		Dim sKey As String
+		Dim sSQL As String
 		' The filter applies only with a field name and a value above zero; otherwise the whole
 		' catalogue is read.
 		If Trim(sFieldWhere) <> "" And szValue > 0 Then
-			sKey = oDMUC_CHGiaPhong.sqlSelect & " WHERE " & sFieldWhere & " = " & szValue
+			sSQL = oDMUC_CHGiaPhong.sqlSelect & " WHERE " & sFieldWhere & " = " & szValue
 		Else
-			sKey = oDMUC_CHGiaPhong.sqlSelect
+			sSQL = oDMUC_CHGiaPhong.sqlSelect
 		End If
 		Load = New clsDMUC_CHGiaPhongs
-		oRSReader = ExcuteQuery(sKey, mADOSQL)
+		oRSReader = ExcuteQuery(sSQL, mADOSQL)
 		Do While Not oRSReader Is Nothing AndAlso oRSReader.Read
             oDMUC_CHGiaPhong = New clsDMUC_CHGiaPhong
             ReadFromRS2Obj(oRSReader, oDMUC_CHGiaPhong)
